@@ -1,0 +1,42 @@
+Imports System.Net.Sockets
+
+Public Class WaitingOfProzess2
+    Private pop As WindowsApplication1.SMTPSession
+    Private tcpL As TcpListener
+    Private clientSocket As Socket
+    Private cc As SMTPSession
+    Private ccSL As New SortedList
+    Public run As Boolean = True
+
+    Private _e As container_smtp_server_empfangen
+
+    ''' <summary>
+    ''' The listener is taken from the container, so both share one TcpListener object.
+    ''' </summary>
+    Public Sub New(ByVal e As WindowsApplication1.container_smtp_server_empfangen)
+        Me.tcpL = e.tcpL
+        Me._e = e
+    End Sub
+
+    Public Event WP(ByVal e As args)
+
+    Public Sub addText(ByVal e As args)
+        ' Handlers receive a new args built from the message, never the caller's object.
+        RaiseEvent WP(New args(e.message))
+    End Sub
+    Public Event anzCounterForm(ByVal e As class_statistikSMTP)
+    Public Sub AddCounter(ByVal e As class_statistikSMTP)
+
+        RaiseEvent anzCounterForm(e)
+    End Sub
+
+    Public Sub allConnectClose()
+        ' Every value in ccSL must be a Socket, or this loop throws InvalidCastException. Closing
+        ' does not remove entries.
+        For Each sock As Socket In Me.ccSL.Values
+            sock.Close()
+        Next
+    End Sub
+    Public Delegate Sub SetTextCallback_WP(ByVal text_base As String)
+
+End Class
