@@ -29,6 +29,27 @@ Public Class WaitingOfProzess
     End Sub
     
     ''' <summary>
+    ''' Accept loop: one POPSession on a thread of its own per client; a stopped listener ends it.
+    ''' </summary>
+    Public Sub waitingForClient()
+        While run
+            Try
+                clientSocket = tcpL.AcceptSocket()
+                ccSL.Add(ccSL.Count, clientSocket)
+                Dim ende As Net.IPEndPoint = clientSocket.RemoteEndPoint
+                cc = New POPSession(clientSocket, ende.Address.ToString, ende.Port.ToString, pfad)
+                AddHandler cc.POPS, AddressOf addText
+                AddHandler cc.anzCounter, AddressOf addStatistik
+                Dim th As New Threading.Thread(AddressOf cc.startSession)
+                th.IsBackground = True
+                th.Start()
+            Catch ex As Exception
+                run = False
+            End Try
+        End While
+    End Sub
+
+    ''' <summary>
     ''' Every value in ccSL is treated as a Socket, so a value of another type throws
     ''' InvalidCastException.
     ''' </summary>

@@ -30,6 +30,26 @@ Public Class WaitingOfProzess2
         RaiseEvent anzCounterForm(e)
     End Sub
 
+    ''' <summary>
+    ''' Accept loop: one SMTPSession on a thread of its own per client; a stopped listener ends it.
+    ''' </summary>
+    Public Sub waitingForClient()
+        While run
+            Try
+                Me.clientSocket = Me.tcpL.AcceptSocket()
+                Me.ccSL.Add(Me.ccSL.Count, Me.clientSocket)
+                Me.cc = New SMTPSession(New container_smtp_server_empfangen(Me.clientSocket), Me._e)
+                AddHandler Me.cc.POPS, AddressOf addText
+                AddHandler Me.cc.anzStatistikSMTP, AddressOf AddCounter
+                Dim th As New Threading.Thread(AddressOf Me.cc.startSession)
+                th.IsBackground = True
+                th.Start()
+            Catch ex As Exception
+                run = False
+            End Try
+        End While
+    End Sub
+
     Public Sub allConnectClose()
         ' Every value in ccSL must be a Socket, or this loop throws InvalidCastException. Closing
         ' does not remove entries.

@@ -15,6 +15,22 @@ Public Class class_pop_server
     ''' Client sockets are closed first while the server thread still counts as alive. Aborting the
     ''' thread first would skip that step, because beendeAlleVerbindungen checks IsAlive.
     ''' </summary>
+    ''' <summary>
+    ''' Listens on the POP3 port of the basic settings on every address; the accept loop of
+    ''' WaitingOfProzess runs on serverThread.
+    ''' </summary>
+    Public Sub listenerStart()
+        tcpL = New TcpListener(Net.IPAddress.Any, CInt(emailControll.TextBox8.Text.Trim))
+        tcpL.Start()
+        WP = New WaitingOfProzess(tcpL, emailControll.TextBox2.Text.Trim)
+        AddHandler WP.WP, AddressOf addText
+        AddHandler WP.anzCounter, AddressOf addStatistik
+        serverThread = New Thread(AddressOf WP.waitingForClient)
+        serverThread.IsBackground = True
+        serverThread.Start()
+        addText(New args("Server gestartet"))
+    End Sub
+
     Public Sub closeConn()
 
         beendeAlleVerbindungen()

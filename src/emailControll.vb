@@ -7,10 +7,19 @@ Partial Public Class emailControll
     Dim aktuelleCelle As Integer
     Dim aktuelleRows As Integer
     ''' <summary>
-    ''' Address and blocked lists, keyed by user name.
+    ''' Address and blocked lists, keyed by the email address.
     ''' </summary>
     Public arrayEmail As SortedList
     Public arrayEmailGesperrt As SortedList
+    ''' <summary>
+    ''' Row number of the address book to address, filled by loadAdressBuch.
+    ''' </summary>
+    Public arrayRowsToEmail As New SortedList
+    ''' <summary>
+    ''' Settings files of the www-Connect POP and SMTP accounts.
+    ''' </summary>
+    Public savePfadWWWServerPop As String = "ixriro_email_www_pop.ini"
+    Public savePfadWWWServerSmtp As String = "ixriro_email_www_smtp.ini"
     ''' <summary>
     ''' True while the SMTP or POP3 server is running.
     ''' </summary>
@@ -46,7 +55,6 @@ Partial Public Class emailControll
     Public Sub AddStatistikSMTP(ByVal e As class_statistikSMTP)
         SetStatistikSMTP(e)
     End Sub
-    Delegate Sub SetCountConnectSMTP(ByVal counter As class_statistikSMTP)
     ''' <summary>
     ''' Server events arrive on the SMTP form's thread, so the call is re-sent through Invoke to run
     ''' on the UI thread. Only "start" events are counted; any exception is swallowed.
@@ -81,6 +89,46 @@ Partial Public Class emailControll
                     ' The total counts every start event. Two messages for one pair give that row
                     ' "2" and raise the total by 2.
                     Label13.Text = (CInt(Label13.Text) + 1).ToString
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Handler attached to the POP3 server's anzCounterForm event, the twin of AddStatistikSMTP.
+    ''' </summary>
+    Public Sub AddStatistikPOP3(ByVal e As class_statistikPOP3)
+        SetStatistikPOP3(e)
+    End Sub
+    ''' <summary>
+    ''' Counts each "start" event in DGV_pop, one row per IP and user, and in the total Label12.
+    ''' </summary>
+    Public Sub SetStatistikPOP3(ByVal counter As class_statistikPOP3)
+        Try
+            If DGV_pop.InvokeRequired Then
+                Dim d As New SetCountConnect(AddressOf SetStatistikPOP3)
+                Me.Invoke(d, New Object() {counter})
+            Else
+                If counter.aktion = "start" Then
+                    Using neu = New class_write_protokoll()
+                        neu.schreibeProtokoll("POP-Meldung " & counter.ip & "/" & counter.email)
+                    End Using
+                    Dim neueZeile As Boolean = True
+                    For x As Integer = 0 To DGV_pop.RowCount - 1
+                        If DGV_pop.Item(0, x).Value = counter.ip And DGV_pop.Item(1, x).Value = counter.email Then
+                            neueZeile = False
+                            DGV_pop.Item(2, x).Value = (CInt(DGV_pop.Item(2, x).Value) + 1).ToString
+                        End If
+                    Next
+                    If neueZeile = True Then
+                        DGV_pop.Rows.Add()
+                        Dim counterDGV As Integer = DGV_pop.RowCount - 1
+                        DGV_pop.Item(0, counterDGV).Value = counter.ip
+                        DGV_pop.Item(1, counterDGV).Value = counter.email
+                        DGV_pop.Item(2, counterDGV).Value = "1"
+                    End If
+                    Label12.Text = (CInt(Label12.Text) + 1).ToString
                 End If
             End If
         Catch ex As Exception
@@ -150,8 +198,8 @@ Partial Public Class emailControll
                     ' Only deletes when the user name is non-empty; with an empty name the path
                     ' would be the mail root itself and Delete(True) would remove every mailbox.
                     If path.Exists = True And CStr(Me.DGV.Item(4, e.RowIndex).Value) <> "" Then path.Delete(True)
-                    Dim eMail As String = Me.DGV.Item(4, e.RowIndex).Value
-                    ' Both lists are keyed by the user name from column 4, so entries are removed
+                    Dim eMail As String = Me.DGV.Item(5, e.RowIndex).Value
+                    ' Both lists are keyed by the address from column 5, so entries are removed
                     ' by that value.
                     If arrayEmailGesperrt.Contains(eMail) Then arrayEmailGesperrt.Remove(eMail)
                     If arrayEmail.Contains(eMail) Then arrayEmail.Remove(eMail)
@@ -595,7 +643,113 @@ Partial Public Class emailControll
         End If
     End Sub
 
-    Private Sub RadioButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
+    ''' <summary>
+    ''' First part of loading: the basic settings and the server name. With a saved admin password
+    ''' the window stays hidden and out of the taskbar until Login accepts the password and calls
+    ''' ladenZwei; without one, loading goes on at once.
+    ''' </summary>
+    Private Sub emailControll_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        arrayEmail = New SortedList
+        arrayEmailGesperrt = New SortedList
+        Using neu = New class_speicher_grund()
+            neu.loadGrundeinstellung()
+        End Using
+        If TextBox5.Text.Trim <> "" Then starteAenderungServer()
+        If TextBox1.Text.Trim <> "" Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
+            Login.Show()
+        Else
+            ladenZwei()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Second part of loading: grids, address book, www-Connect forms and timers, the servers
+    ''' marked "autom", and the hidden mode.
+    ''' </summary>
+    Public Sub ladenZwei()
+        Using neu = New class_adressbuch
+            neu.erstelleAdressbuch()
+            neu.loadAdressBuch()
+        End Using
+        Using neu = New class_ueberwachung
+            neu.erstelleDGVsmtp()
+            neu.erstelleDGVpop()
+            neu.erstelleDGVgesperrteEmail()
+            neu.schreibeDGVGesperrt()
+        End Using
+        Using neu = New class_zeitplaner
+            neu.createBoxenPOP("an", "an", "an", "an")
+            neu.createBoxenSMTP("an", "an", "an", "an")
+        End Using
+        Using neu = New zusatzPOP
+            neu.loadFormular()
+        End Using
+        Using neu = New zusatzSMTP
+            neu.loadFormular()
+        End Using
+        If CheckBox_smtp.Checked = True Then PictureBox11_Click(PictureBox11, EventArgs.Empty)
+        If CheckBox_pop.Checked = True Then PictureBox12_Click(PictureBox12, EventArgs.Empty)
+        If RadioButton2.Checked = True Then
+            NotifyIcon1.Visible = True
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
+        End If
+        Try
+            setTimerPOP()
+            setTimerSMTP()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the server settings; the detected name follows once TextBox5 is resolved.
+    ''' </summary>
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        starteAenderungServer()
+        Using neu = New class_speicher_grund
+            neu.saveGrundeinstellung()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Panel1 shows while class_aenderungServer resolves TextBox5 on a thread of its own.
+    ''' </summary>
+    Private Sub starteAenderungServer()
+        Panel1.Visible = True
+        Panel1.BringToFront()
+        Dim aenderung As New class_aenderungServer(TextBox5.Text.Trim)
+        AddHandler aenderung.anzPanel1, AddressOf setPanel1
+        Dim th As New Threading.Thread(AddressOf aenderung.aenderungServer)
+        th.IsBackground = True
+        th.Start()
+    End Sub
+
+    ''' <summary>
+    ''' anzPanel1: the detected name goes into TextBox6 on the window's thread, and Panel1 hides.
+    ''' </summary>
+    Public Sub setPanel1(ByVal e As class_panel1)
+        If TextBox6.InvokeRequired Then
+            TextBox6.Invoke(New SetConnectPanel1(AddressOf setPanel1), New Object() {e})
+        Else
+            TextBox6.Text = e.newName
+            Panel1.Visible = False
+        End If
+    End Sub
+
+    Public Sub smtpServerKleinMachen()
+        smtpThread.Width = 20
+        smtpThread.Height = 20
+        smtpThread.MaximumSize = New Point(20, 20)
+    End Sub
+
+    Public Sub popServerKleinMachen()
+        pop3Thread.Width = 20
+        pop3Thread.Height = 20
+        pop3Thread.MaximumSize = New Point(20, 20)
+    End Sub
+
+    Private Sub RadioButton1_Click(
+ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
         Using neu = New class_speicher_grund()
             neu.saveGrundeinstellung()
         End Using

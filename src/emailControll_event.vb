@@ -134,7 +134,7 @@ Partial Public Class emailControll
     ''' Has no declared return type, so it returns Object holding a Boolean. It checks the raw,
     ''' untrimmed text.
     ''' </summary>
-    Private Function checkFormularPop()
+    Friend Function checkFormularPop()
 
         If emailserverpop.Text = "" Or emailportpop.Text = "" Or emailanmeldenamepop.Text = "" Or emailkennwortpop.Text = "" Then
             Return False
@@ -180,7 +180,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Function checkFormularSmtp()
+    Friend Function checkFormularSmtp()
 
 
         If emailserversmtp.Text = "" Or emailportsmtp.Text = "" Or emailanmeldenamesmtp.Text = "" Or emailkennwortsmtp.Text = "" Then
@@ -227,7 +227,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub CheckBox1_Click(sender As Object, e As EventArgs)
+    Private Sub CheckBox1_Click(sender As Object, e As EventArgs) Handles emailsyncsmtp_on.Click
 
         ' A checked "on" box disables the schedule group, and an unchecked one enables it. The
         ' scheduler check then runs with the new state.
@@ -355,7 +355,7 @@ Partial Public Class emailControll
     ''' Checks "aus" before "an", the reverse of the SMTP handlers. The order does not change the
     ''' result, since the text cannot be both.
     ''' </summary>
-    Private Sub emailsyncpop_wtvon_TextChanged(sender As Object, e As EventArgs)
+    Private Sub emailsyncpop_wtvon_TextChanged(sender As Object, e As EventArgs) Handles emailsyncpop_wtvon.TextChanged
         If emailsyncpop_wtvon.Text = "aus" Then
             setBoxenPOPAus()
         End If
@@ -365,7 +365,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub emailsyncpop_wtbis_TextChanged(sender As Object, e As EventArgs)
+    Private Sub emailsyncpop_wtbis_TextChanged(sender As Object, e As EventArgs) Handles emailsyncpop_wtbis.TextChanged
 
 
         If emailsyncpop_wtbis.Text = "aus" Then
@@ -377,7 +377,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub emailsyncpop_zeitvon_TextChanged(sender As Object, e As EventArgs)
+    Private Sub emailsyncpop_zeitvon_TextChanged(sender As Object, e As EventArgs) Handles emailsyncpop_zeitvon.TextChanged
 
         If emailsyncpop_zeitvon.Text = "aus" Then
             setBoxenPOPAus()
@@ -388,7 +388,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub emailsyncpop_zeitbis_TextChanged(sender As Object, e As EventArgs)
+    Private Sub emailsyncpop_zeitbis_TextChanged(sender As Object, e As EventArgs) Handles emailsyncpop_zeitbis.TextChanged
 
         If emailsyncpop_zeitbis.Text = "aus" Then
             setBoxenPOPAus()
@@ -399,7 +399,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub timer_hole_www_Tick(sender As Object, e As EventArgs)
+    Private Sub timer_hole_www_Tick(sender As Object, e As EventArgs) Handles timer_hole_www.Tick
 
         Using online As New class_zeitplaner
             online.checkOnlinePOP()
@@ -407,7 +407,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub timer_sende_www_Tick(sender As Object, e As EventArgs)
+    Private Sub timer_sende_www_Tick(sender As Object, e As EventArgs) Handles timer_sende_www.Tick
         Using online As New class_zeitplaner
             online.checkOnlineSMTP()
         End Using
@@ -447,7 +447,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub emailsyncpop_inteval_Leave(sender As Object, e As EventArgs)
+    Private Sub emailsyncpop_inteval_Leave(sender As Object, e As EventArgs) Handles emailsyncpop_inteval.Leave
 
         ' The timer is updated first, then the scheduler check runs at once instead of waiting for
         ' the first tick.
@@ -468,7 +468,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub PictureBox15_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox15_Click(sender As Object, e As EventArgs) Handles PictureBox15.Click
         ' PictureBox15 switches to German, and PictureBox10 below switches to English.
         Using schrift As New class_schrift_sprachen(Me)
             schrift.setGerman(0)
@@ -479,7 +479,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub PictureBox10_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox10_Click(sender As Object, e As EventArgs) Handles PictureBox10.Click
         Using schrift As New class_schrift_sprachen(Me)
             schrift.setUK(0)
             schrift.setSprachIcon("english")
@@ -487,7 +487,7 @@ Partial Public Class emailControll
         End Using
     End Sub
 
-    Private Sub emailControll_Shown(sender As Object, e As EventArgs)
+    Private Sub emailControll_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
 
             Me.Label58.Visible = False

@@ -136,7 +136,7 @@ Public Class pop_load_www
         Try
 
             Using gb As New getUser
-                user = gb.c()
+                user = gb.getUser()
             End Using
             If WindowsApplication1.emailControll.email_crypt_ja.Checked = True Then crypt = True
             pfadSL = New SortedList

@@ -9,6 +9,26 @@ Partial Public Class smtp_server_empfangen
     Private tcpL As System.Net.Sockets.TcpListener
     Private WP As WaitingOfProzess2
 
+    ''' <summary>
+    ''' Listens on the SMTP port of the basic settings on every address; the accept loop of
+    ''' WaitingOfProzess2 runs on serverThread.
+    ''' </summary>
+    Public Sub listenerStart()
+        Try
+            Me.tcpL = New TcpListener(Net.IPAddress.Any, CInt(emailControll.TextBox7.Text.Trim))
+            Me.tcpL.Start()
+            Me.WP = New WaitingOfProzess2(New container_smtp_server_empfangen(Me.tcpL, emailControll.arrayEmail, emailControll.arrayEmailGesperrt, emailControll.TextBox2.Text.Trim, emailControll.email_crypt_ja.Checked))
+            AddHandler Me.WP.WP, AddressOf addText
+            AddHandler Me.WP.anzCounterForm, AddressOf AddCounter
+            Me.serverThread = New Thread(AddressOf Me.WP.waitingForClient)
+            Me.serverThread.IsBackground = True
+            Me.serverThread.Start()
+            addText(New args("Server gestartet"))
+        Catch ex As Exception
+            addText(New args("listenerStart " & ex.Message))
+        End Try
+    End Sub
+
     Public Sub closeConn()
         Try
             ' Client sockets are closed before the thread is aborted, because

@@ -1,0 +1,104 @@
+<TestFixture> Public Class AdressbuchTests
+    Inherits Grundlage
+
+    <Test> Public Sub Ohne_Domain_wird_keine_Email_angelegt()
+        starte()
+        fenster.ts_neu.PerformClick()
+        Assert.Contains("Wählen Sie bitte zuerst die IP und Domain aus.", meldungen)
+        Assert.AreEqual(0, fenster.DGV.RowCount)
+    End Sub
+
+    <Test> Public Sub Adressen_mit_Ordner_und_verschluesseltem_Passwort()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        Assert.AreEqual("alice@" & domain(), fenster.DGV(5, 0).Value)
+        Assert.AreEqual("bob@" & domain(), fenster.DGV(5, 1).Value)
+        Assert.AreEqual("********", fenster.DGV(6, 0).Value)
+        Dim passwortDatei As String = Path.Combine(mailOrdner("alice"), "password.txt")
+        Assert.IsTrue(Directory.Exists(mailOrdner("bob")))
+        Assert.AreNotEqual("geheim", File.ReadAllText(passwortDatei))
+        Using lesen As New class_save_read
+            Assert.AreEqual("geheim", lesen.leseIniK_Crypt(passwortDatei))
+        End Using
+        starteNeu()
+        Assert.AreEqual(2, fenster.DGV.RowCount)
+        Assert.AreEqual("bob@" & domain(), fenster.DGV(5, 1).Value)
+        Assert.AreEqual("********", fenster.DGV(6, 1).Value)
+        CollectionAssert.AreEqual(New String() {"alice@" & domain(), "bob@" & domain()}, fenster.ComboBox1.Items)
+    End Sub
+
+    <Test> Public Sub Sperren_und_Freigeben_bleibt_ueber_den_Neustart()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        fenster.ComboBox1.SelectedItem = "bob@" & domain()
+        klick(fenster.Button7)
+        CollectionAssert.AreEqual(New String() {"alice@" & domain()}, fenster.ComboBox1.Items)
+        Assert.AreEqual("bob@" & domain(), fenster.DGV_gesperrt(2, 0).Value)
+        starteNeu()
+        Assert.AreEqual(1, fenster.DGV_gesperrt.RowCount)
+        Assert.IsTrue(fenster.arrayEmailGesperrt.Contains("bob@" & domain()))
+        zelleKlick(fenster.DGV_gesperrt, 4, 0)
+        Assert.AreEqual(0, fenster.DGV_gesperrt.RowCount)
+        starteNeu()
+        CollectionAssert.AreEqual(New String() {"alice@" & domain(), "bob@" & domain()}, fenster.ComboBox1.Items)
+    End Sub
+
+    <Test> Public Sub Loeschen_entfernt_Ordner_Zeile_und_Adresse()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        zelleKlick(fenster.DGV, 8, 0)
+        Assert.IsFalse(Directory.Exists(mailOrdner("alice")))
+        Assert.AreEqual(1, fenster.DGV.RowCount)
+        Assert.AreEqual("bob", fenster.DGV(4, 0).Value)
+        Assert.AreEqual("1", fenster.DGV(0, 0).Value)
+        Assert.IsFalse(fenster.arrayEmail.Contains("alice@" & domain()))
+        CollectionAssert.AreEqual(New String() {"bob@" & domain()}, fenster.ComboBox1.Items)
+    End Sub
+
+    <Test> Public Sub Gesperrte_Adresse_verschwindet_beim_Loeschen_aus_der_Sperrliste()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        fenster.ComboBox1.SelectedItem = "alice@" & domain()
+        klick(fenster.Button7)
+        zelleKlick(fenster.DGV, 8, 0)
+        Assert.IsFalse(fenster.arrayEmailGesperrt.Contains("alice@" & domain()))
+        Assert.AreEqual(0, fenster.DGV_gesperrt.RowCount)
+    End Sub
+
+    <Test> Public Sub Aliaswechsel_fragt_und_verlangt_neues_Passwort()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        starteNeu()
+        meldungen.Clear()
+        tippe(4, 1, "robert")
+        Assert.IsTrue(meldungen.Any(Function(m) m.StartsWith("Der Eintrag ist bereits mit der Email 'bob@")))
+        Assert.Contains("Sie müssen das Kennwort neu setzen", meldungen)
+        Assert.IsFalse(Directory.Exists(mailOrdner("bob")))
+        Assert.IsTrue(Directory.Exists(mailOrdner("robert")))
+        Assert.AreEqual("robert@" & domain(), fenster.DGV(5, 1).Value)
+        Assert.AreEqual("", fenster.DGV(6, 1).Value)
+    End Sub
+
+    <Test> Public Sub Alias_darf_nicht_aus_dem_Mailordner_fuehren()
+        grundeinstellung()
+        starteMitAdressen()
+        fenster.ts_neu.PerformClick()
+        tippe(4, 0, "..")
+        Assert.Contains("Der Alias '..' ist als Ordnername nicht zulässig.", meldungen)
+        Assert.AreEqual(0, fenster.arrayEmail.Count)
+    End Sub
+
+    <Test> Public Sub Passwortpruefung_fuer_PASS_und_APOP()
+        Dim datei As String = Path.Combine(ordner, "password.txt")
+        Using neu As New class_save_read
+            neu.schreibeIniK_Crypt(datei, "geheim")
+            Assert.IsTrue(neu.checkPerPASS(datei, "geheim"))
+            Assert.IsFalse(neu.checkPerPASS(datei, "falsch"))
+            Assert.IsFalse(neu.checkPerPASS(Path.Combine(ordner, "fehlt.txt"), "geheim"))
+            ' RFC 1939: MD5("<1896.697170952@dbc.mtview.ca.us>tanstaaf")
+            neu.schreibeIniK_Crypt(datei, "tanstaaf")
+            Assert.IsTrue(neu.checkPerAPOP("<1896.697170952@dbc.mtview.ca.us>", datei, "c4c9334bac560ecc979e58001b3e22fb"))
+            Assert.IsFalse(neu.checkPerAPOP("<1896.697170953@dbc.mtview.ca.us>", datei, "c4c9334bac560ecc979e58001b3e22fb"))
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,89 @@
+Imports System.Net
+
+<TestFixture> Public Class StartTests
+    Inherits Grundlage
+
+    <Test> Public Sub Hauptfenster_zeigt_sieben_Reiter()
+        grundeinstellung()
+        starte()
+        Assert.AreEqual("ixriro_emailserver", fenster.Text)
+        Assert.AreEqual(7, fenster.TabControl1.TabPages.Count)
+        Assert.IsTrue(fenster.Visible)
+    End Sub
+
+    <Test> Public Sub Erster_Start_fragt_nach_der_Sprache()
+        starte()
+        pumpe(Function() Application.OpenForms.OfType(Of sprache).Any())
+        Assert.AreEqual("Sprache/Language", Application.OpenForms.OfType(Of sprache).Single().Text)
+        Assert.IsFalse(fenster.Visible)
+    End Sub
+
+    <Test> Public Sub Gespeicherte_Einstellungen_kommen_zurueck()
+        grundeinstellung(crypt:=True)
+        starte()
+        fenster.TextBox7.Text = "2525"
+        fenster.CheckBox_pop.Checked = True
+        fenster.Button6.PerformClick()
+        Assert.Contains("Daten wurden gespeichert.", meldungen)
+        starteNeu()
+        Assert.AreEqual(ordner & "\mail", fenster.TextBox2.Text)
+        Assert.AreEqual(ordner & "\log", fenster.TextBox3.Text)
+        Assert.AreEqual("127.0.0.1", fenster.TextBox5.Text)
+        Assert.AreEqual("2525", fenster.TextBox7.Text)
+        Assert.AreEqual(popPort.ToString, fenster.TextBox8.Text)
+        Assert.IsTrue(fenster.email_crypt_ja.Checked)
+        Assert.IsTrue(fenster.RadioButton1.Checked)
+        Assert.IsTrue(fenster.CheckBox_pop.Checked)
+        Assert.AreEqual("german", fenster.sprache)
+    End Sub
+
+    <Test> Public Sub Englische_Flagge_schaltet_die_Beschriftung_um()
+        grundeinstellung()
+        starte()
+        Assert.AreEqual("Grundeinstellungen", fenster.TabPage1.Text)
+        klick(fenster.PictureBox10)
+        Assert.AreEqual("english", fenster.sprache)
+        Assert.AreEqual("Basic settings", fenster.TabPage1.Text)
+        Assert.AreEqual("Server settings", fenster.GroupBox2.Text)
+        Assert.AreEqual("save all", fenster.Button6.Text)
+        Assert.AreEqual("show", fenster.remindanzeigenToolStripMenuItem.Text)
+        starteNeu()
+        Assert.AreEqual("english", fenster.sprache)
+        Assert.AreEqual("Basic settings", fenster.TabPage1.Text)
+        klick(fenster.PictureBox15)
+        Assert.AreEqual("Grundeinstellungen", fenster.TabPage1.Text)
+        Assert.AreEqual("Email neu anlegen", fenster.ts_neu.Text)
+    End Sub
+
+    <Test> Public Sub ServerIP_gibt_den_erkannten_Namen()
+        grundeinstellung()
+        starte()
+        pumpe(Function() fenster.TextBox6.Text <> "")
+        fenster.TextBox6.Text = ""
+        fenster.TextBox5.Text = "127.0.0.1"
+        fenster.Button2.PerformClick()
+        pumpe(Function() fenster.TextBox6.Text <> "")
+        Assert.AreEqual(Dns.GetHostEntry(IPAddress.Loopback).HostName, fenster.TextBox6.Text)
+        Assert.IsFalse(fenster.Panel1.Visible)
+        starteNeu()
+        pumpe(Function() fenster.TextBox6.Text <> "")
+        Assert.AreEqual(Dns.GetHostEntry(IPAddress.Loopback).HostName, fenster.TextBox6.Text)
+    End Sub
+
+    <Test> Public Sub Adminpasswort_oeffnet_das_Fenster_mit_Adressbuch()
+        grundeinstellung()
+        starteMitAdressen("alice")
+        fenster.TextBox1.Text = "chef"
+        fenster.Button1.PerformClick()
+        starteNeu()
+        pumpe(Function() Application.OpenForms.OfType(Of Login).Any())
+        Dim anmelden As Login = Application.OpenForms.OfType(Of Login).Single()
+        Assert.IsFalse(fenster.Visible)
+        Assert.AreEqual(0, fenster.DGV.RowCount)
+        anmelden.PasswordTextBox.Text = "chef"
+        anmelden.OK.PerformClick()
+        pumpe(Function() True)
+        Assert.IsTrue(fenster.Visible)
+        Assert.AreEqual("alice", fenster.DGV(4, 0).Value)
+    End Sub
+End Class
