@@ -59,9 +59,10 @@ Public Class class_crypt
             Dim output As String = String.Empty
             Dim key As Integer = Integer.Parse(str.Substring(str.LastIndexOf("\") + 1))
             str = str.Substring(0, str.LastIndexOf("\"))
-            Dim arr As String() = str.Split("\"c)
-            For Each s As String In arr
-                Dim i As Integer = Asc(CChar(s))
+            ' Every crypted character is followed by one "\", which the character itself may be, so
+            ' the characters stand at every second place.
+            For pos As Integer = 0 To str.Length - 1 Step 2
+                Dim i As Integer = Asc(str.Chars(pos))
                 output += (Chr(i Xor key)).ToString()
             Next
             Return output

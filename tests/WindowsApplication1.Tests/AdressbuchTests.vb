@@ -88,6 +88,17 @@
         Assert.AreEqual(0, fenster.arrayEmail.Count)
     End Sub
 
+    <Test> Public Sub Verschluesselte_Datei_kommt_mit_jedem_Zeichen_zurueck()
+        Dim datei As String = Path.Combine(ordner, "x_j.mail")
+        Dim text As String = "\" & String.Concat(Enumerable.Range(32, 95).Select(Function(c) ChrW(c))) & vbCrLf & "." & vbCrLf
+        Using neu As New class_save_read
+            For versuch As Integer = 1 To 50
+                neu.schreibeIniK_Crypt(datei, text)
+                Assert.AreEqual(text, neu.leseIniK_Crypt(datei))
+            Next
+        End Using
+    End Sub
+
     <Test> Public Sub Passwortpruefung_fuer_PASS_und_APOP()
         Dim datei As String = Path.Combine(ordner, "password.txt")
         Using neu As New class_save_read
