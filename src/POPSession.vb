@@ -57,6 +57,10 @@ Public Class POPSession
         While (dataReceived.ToLower.StartsWith("quit") = False)
             Try
                 Len = tcpC.Receive(BytesRx, SocketFlags.None)
+                If Len = 0 Then
+                    dataReceived = "quit"
+                    Continue While
+                End If
                 dataReceived = System.Text.Encoding.ASCII.GetString(BytesRx, 0, Len)
                 RaiseEvent POPS(New args("C:" & dataReceived.ToString))
                 ftpCommand(dataReceived)

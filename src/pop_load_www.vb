@@ -54,6 +54,8 @@ Public Class pop_load_www
 
     Private Sub SetText(ByVal [text_base] As String)
 
+        ' The window closes itself once all is copied, while the fetch may still report.
+        If Me.IsDisposed Then Exit Sub
         Try
 
             ' InvokeRequired vergleicht den Thread-ID des Aufrufers mit dem 

@@ -78,5 +78,8 @@ Imports System.Text
         StringAssert.StartsWith("-Err", ergebnis(0))
         StringAssert.StartsWith("+OK bob's maildrop has 2 messages", ergebnis(1))
         StringAssert.StartsWith("-Err", ergebnis(2))
+        ' The clients above leave without QUIT; the server ends those sessions quietly.
+        pumpe(Function() False, 2)
+        Assert.IsFalse(meldungen.Any(Function(m) m.StartsWith("Fehler")))
     End Sub
 End Class

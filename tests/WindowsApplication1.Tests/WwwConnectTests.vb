@@ -186,5 +186,8 @@ Imports System.Net.Sockets
         pumpe(Function() abgeholt() And Directory.GetFiles(mailOrdner("sendewww"), "*.mail").Length = 0, 60)
         Assert.IsTrue(abgeholt())
         Assert.AreEqual(0, Directory.GetFiles(mailOrdner("sendewww"), "*.mail").Length)
+        ' Later runs find nothing new; their window closes while the fetch still reports.
+        pumpe(Function() False, 8)
+        Assert.IsFalse(meldungen.Any(Function(m) m.StartsWith("f3")))
     End Sub
 End Class
