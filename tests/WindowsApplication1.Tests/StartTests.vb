@@ -18,6 +18,15 @@ Imports System.Net
         Assert.IsFalse(fenster.Visible)
     End Sub
 
+    <Test> Public Sub Versteckt_laesst_nur_das_Symbol_im_Infobereich()
+        grundeinstellung(versteckt:=True)
+        starte()
+        pumpe(Function() Not fenster.Visible)
+        Assert.IsFalse(fenster.Visible)
+        Assert.IsTrue(fenster.NotifyIcon1.Visible)
+        Assert.AreEqual(9, fenster.DGV.ColumnCount)
+    End Sub
+
     <Test> Public Sub Gespeicherte_Einstellungen_kommen_zurueck()
         grundeinstellung(crypt:=True)
         starte()
