@@ -19,11 +19,7 @@ Public Class class_sendSMTP
                         emailControll.emailanmeldenamesmtp.Text.Trim, emailControll.emailkennwortsmtp.Text.Trim, _
                         inhalt.email_von, inhalt.email_an, datei.FullName)
                 End Using
-                Dim gesendet As Boolean = sendeMail(senden)
-                Using neu = New class_write_protokoll
-                    neu.schreibeProtokoll("www-SMTP " & senden.email_von & "/" & senden.email_an & " " & gesendet.ToString)
-                End Using
-                If gesendet = True Then datei.Delete()
+                If sendeMail(senden) = True Then datei.Delete()
             Next
         End If
         Me.Close()

@@ -130,7 +130,35 @@ Imports System.Net.Sockets
         Assert.AreEqual(3, meldungen.Where(Function(m) m = "ACHTUNG! Es konnte keine Verbindung hergestellt werden.").Count)
     End Sub
 
+    ''' <summary>
+    ''' A provider that offers AUTH LOGIN gets the account's name and password, base64 coded.
+    ''' </summary>
+    <Test> Public Sub Verbindungstest_meldet_sich_mit_AUTH_LOGIN_an()
+        Dim server As New TcpListener(IPAddress.Loopback, 0)
+        server.Start()
+        Dim gehoert As New List(Of String)
+        Dim gegenstelle As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+            Sub()
+                Using sitzung As TcpClient = server.AcceptTcpClient()
+                    Dim leser As New StreamReader(sitzung.GetStream())
+                    Dim schreiber As New StreamWriter(sitzung.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    schreiber.WriteLine("220 anbieter")
+                    For Each antwort As String In New String() {"250-anbieter" & vbCrLf & "250 AUTH PLAIN LOGIN", "334 VXNlcm5hbWU6", "334 UGFzc3dvcmQ6", "235 ok", "221 bye"}
+                        gehoert.Add(leser.ReadLine())
+                        schreiber.WriteLine(antwort)
+                    Next
+                End Using
+            End Sub)
+        Using verbindung As New class_zusatz
+            Assert.IsTrue(verbindung.ConnectSMTP("127.0.0.1", hafenPort(server), "carol", "kennwort"))
+        End Using
+        gegenstelle.Wait(5000)
+        server.Stop()
+        CollectionAssert.AreEqual(New String() {"AUTH LOGIN", "Y2Fyb2w=", "a2VubndvcnQ=", "QUIT"}, gehoert.Skip(1))
+    End Sub
+
     <Test> Public Sub Sync_holt_die_Mails_des_Kontos_in_jedes_Postfach()
+
         grundeinstellung()
         starteMitAdressen("alice", "bob")
         starteAnbieter()
