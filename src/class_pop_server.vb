@@ -12,10 +12,6 @@ Public Class class_pop_server
     Dim WP As WaitingOfProzess
 
     ''' <summary>
-    ''' Client sockets are closed first while the server thread still counts as alive. Aborting the
-    ''' thread first would skip that step, because beendeAlleVerbindungen checks IsAlive.
-    ''' </summary>
-    ''' <summary>
     ''' Listens on the POP3 port of the basic settings on every address; the accept loop of
     ''' WaitingOfProzess runs on serverThread.
     ''' </summary>
@@ -31,6 +27,10 @@ Public Class class_pop_server
         addText(New args("Server gestartet"))
     End Sub
 
+    ''' <summary>
+    ''' Client sockets are closed first while the server thread still counts as alive. Aborting the
+    ''' thread first would skip that step, because beendeAlleVerbindungen checks IsAlive.
+    ''' </summary>
     Public Sub closeConn()
 
         beendeAlleVerbindungen()

@@ -68,13 +68,12 @@ Public Class class_write_protokoll
                 Dim labSttrLog As String = sr.ReadToEnd
                 sr.Close()
                 fs.Close()
-                ' Lines end in CR LF, so after splitting on CR each piece keeps a leading LF, and
-                ' the final piece is a lone LF.
-                Dim line() As String = labSttrLog.Split(Chr(13))
+                ' Lines end in CR LF; splitting on both and dropping empty pieces gives one piece
+                ' per line, without line breaks.
+                Dim line() As String = labSttrLog.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
                 Dim i As Integer = 0
                 For counter = line.Length - 1 To 0 Step -1
-                    ' Pieces of length 0 or 1 (only the LF) are skipped, but they still count
-                    ' toward the limit.
+                    ' Pieces of length 1 are skipped, but they still count toward the limit.
                     If line(counter).Length > 1 Then
                         emailControll.ListBox1.Items.Add(line(counter))
                     End If

@@ -61,7 +61,7 @@ Partial Public Class emailControll
     ''' </summary>
     Public Sub SetStatistikSMTP(ByVal counter As class_statistikSMTP)
         Try
-            If DGV_smtp.InvokeRequired Then
+            If Me.InvokeRequired Then
                 Dim d As New SetCountConnectSMTP(AddressOf SetStatistikSMTP)
                 Me.Invoke(d, New Object() {counter})
             Else
@@ -106,7 +106,7 @@ Partial Public Class emailControll
     ''' </summary>
     Public Sub SetStatistikPOP3(ByVal counter As class_statistikPOP3)
         Try
-            If DGV_pop.InvokeRequired Then
+            If Me.InvokeRequired Then
                 Dim d As New SetCountConnect(AddressOf SetStatistikPOP3)
                 Me.Invoke(d, New Object() {counter})
             Else
@@ -527,9 +527,8 @@ Partial Public Class emailControll
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         Try
-            ' Tabs are matched by caption text, so renaming "Adressbuch" or "Protokoll" disables
-            ' these checks.
-            If TabControl1.SelectedTab.Text = "Adressbuch" And Me.TextBox6.Text = "" Then
+            ' Tabs are matched by their pages, so the checks act in both languages.
+            If TabControl1.SelectedTab Is TabPage2 And Me.TextBox6.Text = "" Then
                 Dim info As String = "Wählen Sie bitte erst eine gültige Domain aus."
                 If Me.sprache = "english" Then
                     info = "You select a valid domain, please."
@@ -541,7 +540,7 @@ Partial Public Class emailControll
                 Me.TextBox6.Focus()
             End If
             ' The log is only shown once a log path is set.
-            If TabControl1.SelectedTab.Text = "Protokoll" And Me.TextBox3.Text <> "" Then
+            If TabControl1.SelectedTab Is TabPage6 And Me.TextBox3.Text <> "" Then
                 Using neu = New class_write_protokoll
                     neu.zeigeProtokoll()
                 End Using
@@ -690,6 +689,7 @@ Partial Public Class emailControll
         End Using
         If CheckBox_smtp.Checked = True Then PictureBox11_Click(PictureBox11, EventArgs.Empty)
         If CheckBox_pop.Checked = True Then PictureBox12_Click(PictureBox12, EventArgs.Empty)
+        NotifyIcon1.Icon = Me.Icon
         If RadioButton2.Checked = True Then
             NotifyIcon1.Visible = True
             Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide))
@@ -748,8 +748,7 @@ Partial Public Class emailControll
         pop3Thread.MaximumSize = New Point(20, 20)
     End Sub
 
-    Private Sub RadioButton1_Click(
-ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
+    Private Sub RadioButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
         Using neu = New class_speicher_grund()
             neu.saveGrundeinstellung()
         End Using

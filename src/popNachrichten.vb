@@ -113,11 +113,11 @@ Public Class popNachrichten
 
                             Dim pfad1 As String = pfad + "\" + createTeilPfad() + "_j.mail"
                             RaiseEvent POPS(New args("p:" + pfad1))
-                            wr.schreibeIniK_Crypt(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 1))
+                            wr.schreibeIniK_Crypt(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 2))
                         Else
                             Dim pfad1 As String = pfad + "\" + createTeilPfad() + "_n.mail"
                             RaiseEvent POPS(New args("p:" + pfad1))
-                            wr.schreibeIniK(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 1))
+                            wr.schreibeIniK(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 2))
                         End If
                     End Using
                     response = ""
@@ -218,7 +218,7 @@ Public Class popNachrichten
         Try
             Do While reader.Peek() > -1
 
-                response.Append(reader.ReadLine() + vbCr)
+                response.Append(reader.ReadLine() + vbCrLf)
             Loop
             If response.ToString.IndexOf(CChar(vbCr)) > -1 Then
                 RaiseEvent POPS(New args("S:" + response.ToString.Substring(0, response.ToString.IndexOf(CChar(vbCr)))))

@@ -54,6 +54,7 @@ Imports System.Text
         Assert.AreEqual("bob", fenster.DGV_pop(1, 0).Value)
         Assert.AreEqual("1", fenster.DGV_pop(2, 0).Value)
         Assert.AreEqual("1", fenster.Label12.Text)
+        StringAssert.Contains("POP-Meldung 127.0.0.1/bob", File.ReadAllText(Directory.GetFiles(Path.Combine(ordner, "log"))(0)))
         klick(fenster.PictureBox12)
         Assert.IsFalse(fenster.actionPOP)
         Assert.IsTrue(portFrei(popPort))

@@ -42,7 +42,9 @@
         klick(fenster.PictureBox11)
         Assert.IsFalse(fenster.actionSMTP)
         Assert.IsTrue(portFrei(smtpPort))
-        StringAssert.Contains("SMTP Start.", File.ReadAllText(Directory.GetFiles(Path.Combine(ordner, "log"))(0)))
+        Dim protokoll As String = File.ReadAllText(Directory.GetFiles(Path.Combine(ordner, "log"))(0))
+        StringAssert.Contains("SMTP Start.", protokoll)
+        StringAssert.Contains("SMTP-Meldung alice@" & domain() & "/bob@" & domain(), protokoll)
     End Sub
 
     <Test> Public Sub Verschluesselt_abgelegte_Mail_ist_nicht_lesbar()

@@ -24,6 +24,7 @@ Imports System.Net
         pumpe(Function() Not fenster.Visible)
         Assert.IsFalse(fenster.Visible)
         Assert.IsTrue(fenster.NotifyIcon1.Visible)
+        Assert.IsNotNull(fenster.NotifyIcon1.Icon)
         Assert.AreEqual(9, fenster.DGV.ColumnCount)
     End Sub
 
@@ -62,6 +63,32 @@ Imports System.Net
         klick(fenster.PictureBox15)
         Assert.AreEqual("Grundeinstellungen", fenster.TabPage1.Text)
         Assert.AreEqual("Email neu anlegen", fenster.ts_neu.Text)
+    End Sub
+
+    <Test> Public Sub Protokoll_und_Adressbuchpruefung_in_beiden_Sprachen()
+        grundeinstellung()
+        starte()
+        Using protokoll As New class_write_protokoll
+            For i As Integer = 1 To 35
+                protokoll.schreibeProtokoll("Zeile " & i)
+            Next
+        End Using
+        fenster.TabControl1.SelectedTab = fenster.TabPage6
+        Assert.AreEqual(31, fenster.ListBox1.Items.Count)
+        Assert.That(fenster.ListBox1.Items(0), Does.Match("^[0-9:]{8}_Zeile 35$"))
+        Assert.That(fenster.ListBox1.Items(30), Does.Match("^[0-9:]{8}_Zeile 5$"))
+        klick(fenster.PictureBox10)
+        fenster.TabControl1.SelectedTab = fenster.TabPage1
+        Using protokoll As New class_write_protokoll
+            protokoll.schreibeProtokoll("Zeile 36")
+        End Using
+        fenster.TabControl1.SelectedTab = fenster.TabPage6
+        StringAssert.EndsWith("_Zeile 36", fenster.ListBox1.Items(0))
+        fenster.TextBox6.Text = ""
+        fenster.TabControl1.SelectedTab = fenster.TabPage2
+        pumpe(Function() meldungen.Count > 0)
+        Assert.Contains("You select a valid domain, please.", meldungen)
+        Assert.AreEqual(0, fenster.TabControl1.SelectedIndex)
     End Sub
 
     <Test> Public Sub ServerIP_gibt_den_erkannten_Namen()

@@ -166,7 +166,7 @@ Imports System.Net.Sockets
         fenster.emailsyncpop_on.Checked = True
         klick(fenster.button_sync_pop)
         pumpe(Function() abgeholt() AndAlso Not Application.OpenForms.OfType(Of pop_load_www).Any(), 60)
-        StringAssert.Contains("Hallo von aussen", File.ReadAllText(Directory.GetFiles(mailOrdner("alice"), "*.mail")(0)))
+        StringAssert.StartsWith("From: dave@other.example" & vbCrLf & "To: carol@other.example" & vbCrLf & vbCrLf & "Hallo von aussen" & vbCrLf, File.ReadAllText(Directory.GetFiles(mailOrdner("alice"), "*.mail")(0)))
         StringAssert.Contains("Hallo von aussen", File.ReadAllText(Directory.GetFiles(mailOrdner("bob"), "*.mail")(0)))
         Assert.AreEqual(1, Directory.GetFiles(mailOrdner("loadwww_sicherung"), "*.mail").Length)
         Assert.AreEqual(0, Directory.GetFiles(Path.Combine(anbieter, "carol"), "*.mail").Length)
