@@ -728,8 +728,8 @@ Partial Public Class emailControll
     ''' anzPanel1: the detected name goes into TextBox6 on the window's thread, and Panel1 hides.
     ''' </summary>
     Public Sub setPanel1(ByVal e As class_panel1)
-        If TextBox6.InvokeRequired Then
-            TextBox6.Invoke(New SetConnectPanel1(AddressOf setPanel1), New Object() {e})
+        If Me.InvokeRequired Then
+            Me.Invoke(New SetConnectPanel1(AddressOf setPanel1), New Object() {e})
         Else
             TextBox6.Text = e.newName
             Panel1.Visible = False
