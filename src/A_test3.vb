@@ -89,7 +89,8 @@ Public Class class_crypt
                 Dim lDESStreamWriter As System.IO.StreamWriter = New System.IO.StreamWriter(vDESCryptoStream)
                 lDESStreamWriter.WriteLine(Wort)
                 lDESStreamWriter.Close()
-                Dim encrypted As String = System.Text.Encoding.Default.GetString(vMemStreamDES.ToArray)
+                ' Base64 keeps every byte of the cipher text, and holds no line break for ReadLine.
+                Dim encrypted As String = Convert.ToBase64String(vMemStreamDES.ToArray)
                 If check2 = True Then
                     lDESStreamWriter = New System.IO.StreamWriter("webcam_ge.ini")
                     lDESStreamWriter.WriteLine(encrypted)
@@ -107,7 +108,7 @@ Public Class class_crypt
                 Dim xDESICryptoTransformDecryptor As System.Security.Cryptography.ICryptoTransform
                 xDESICryptoTransformDecryptor = xDESCryptoServiceProvider.CreateDecryptor
 
-                vMemStreamDES = New System.IO.MemoryStream(System.Text.Encoding.Default.GetBytes(Wort))
+                vMemStreamDES = New System.IO.MemoryStream(Convert.FromBase64String(Wort))
 
                 vDESCryptoStream = New System.Security.Cryptography.CryptoStream(vMemStreamDES, xDESICryptoTransformDecryptor, System.Security.Cryptography.CryptoStreamMode.Read)
 
@@ -272,11 +273,12 @@ Public Class class_emailinhalt2 : Implements IDisposable
 
             email_subject = emailInhalt.Substring(emailInhalt.ToLower.IndexOf("subject:") + 8)
             email_subject = email_subject.Substring(0, email_subject.IndexOf(Chr(13)))
-            email_von = emailInhalt.Substring(Chr(13) & emailInhalt.ToLower.IndexOf("from:") + 6)
+            ' Headers are found at a line start only; the LF put in front lets the first line match.
+            email_von = emailInhalt.Substring((vbLf & emailInhalt).ToLower.IndexOf(vbLf & "from:") + 6)
             email_von = email_von.Substring(0, email_von.IndexOf(Chr(13))).Trim
-            email_an = emailInhalt.Substring(Chr(13) & emailInhalt.ToLower.IndexOf("to:") + 3)
+            email_an = emailInhalt.Substring((vbLf & emailInhalt).ToLower.IndexOf(vbLf & "to:") + 3)
             email_an = email_an.Substring(0, email_an.IndexOf(Chr(13))).Trim
-            email_date = emailInhalt.Substring(Chr(13) & emailInhalt.ToLower.IndexOf("date:") + 5)
+            email_date = emailInhalt.Substring((vbLf & emailInhalt).ToLower.IndexOf(vbLf & "date:") + 5)
             email_date = email_date.Substring(0, email_date.IndexOf(Chr(13))).Trim
 
             If email_mime.Trim = "multipart/mixed" Then
@@ -309,7 +311,8 @@ Public Class class_emailinhalt2 : Implements IDisposable
                     teileArray.Add(p, test)
                     test = ""
                 Else
-                    test &= s
+                    ' Split took the CR away; it is put back, so getBodyText finds "bit" & vbCr.
+                    test &= s & vbCr
                 End If
             Next
             getInhaltAnhang()
@@ -358,13 +361,13 @@ Public Class class_emailinhalt2 : Implements IDisposable
             Dim email_body_text As String = ""
             Dim t As String = ReverseString(textI)
             email_anhang_mime = textI.Substring(textI.IndexOf("Content-Type:") + 13)
-            email_anhang_mime = textI.Substring(textI.IndexOf("/"))
+            email_anhang_mime = email_anhang_mime.Substring(email_anhang_mime.IndexOf("/"))
             email_anhang_mime = email_anhang_mime.Substring(0, email_anhang_mime.IndexOf(";"))
             email_anhang_name = textI.Substring(textI.IndexOf("filename=" & Chr(34)) + 10)
             email_anhang_name = email_anhang_name.Substring(0, email_anhang_name.IndexOf(Chr(34)))
             Dim i As Integer = textI.ToString.LastIndexOf(email_anhang_name & Chr(34)) + (email_anhang_name).Length + 1
             email_body_text = textI.Substring(i).ToString.Trim
-            email_anhang_Liste.Add(Now, New anhang(email_anhang_name, email_anhang_art, email_body_text, email_anhang_mime))
+            email_anhang_Liste.Add(email_anhang_Liste.Count, New anhang(email_anhang_name, email_anhang_art, email_body_text, email_anhang_mime))
             Return ""
         Catch ex As Exception
             Exit Function

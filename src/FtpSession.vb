@@ -46,6 +46,7 @@ Public Class FTPSession
 
                 Dim remoteEndPoint As IPEndPoint = clientSocket.RemoteEndPoint()
                 Dim client As New class_Client_popup(eindex, clientSocket, remoteEndPoint.Address.ToString, remoteEndPoint.Port, _args)
+                arrayClient.Add(eindex, client)
 
 
                 ' Attached before the thread starts so the client's first events are not lost.
@@ -57,8 +58,8 @@ Public Class FTPSession
                 clientThread.Start()
 
 
-                ' MsgBox is modal, so no further client is accepted until it is closed.
-                MsgBox("Client: " & remoteEndPoint.Address.ToString)
+                ' Reported to the log, not in a modal box, so the next client is accepted at once.
+                RaiseEvent anzFolge2(New class_MeineArgs_base2("Client: " & remoteEndPoint.Address.ToString))
 
 
             Catch ex As Exception

@@ -69,7 +69,7 @@ Public Class POPSession
             End Try
         End While
         Try
-            If tcpC.Connected Then tcpC.Close()
+            tcpC.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -102,7 +102,7 @@ Public Class POPSession
             cmds = cmd.Trim.Split(" ")
             cmdID = cmds(0).ToLower.Trim
             If Me.SLCommands.Contains(cmdID) = False Then
-                Me.showMessage("+OK QUIT")
+                Me.showMessage("-Err unknown command.")
                 RaiseEvent POPS(New args(cAdress & ":Cd err " & cmdID))
             Else
                 If cmdID = "stat" Then
@@ -168,7 +168,8 @@ Public Class POPSession
                     Dim rw As String
                     rw = pfadMail & "\" & loginName & "\password.txt"
                     Using sr As New class_save_read
-                        If sr.checkPerPASS(rw, cmds(1)) = False Then
+                        ' The password is the rest of the line, spaces included.
+                        If sr.checkPerPASS(rw, cmd.Trim.Substring(5)) = False Then
                             Me.showMessage("-Err no password ok.")
                             Exit Sub
                         End If
@@ -195,6 +196,7 @@ Public Class POPSession
 
                     Dim fil As New IO.FileInfo(arrayL.Item(CInt(cmds(1))).FullName)
                     If fil.Exists = True Then fil.Delete()
+                    arrayL.Remove(CInt(cmds(1)))
                     Me.showMessage("+OK message " & cmds(1) & " deleted.")
                 Else
                     Me.showMessage(SLCommands.Item(cmdID))
@@ -202,7 +204,7 @@ Public Class POPSession
                 End If
             End If
         Catch ex As Exception
-            MsgBox("Fehler " & ex.StackTrace.ToString)
+            Me.showMessage("-Err " & ex.Message)
         End Try
     End Sub
     Private Function istGueltigerLoginName(ByVal name As String) As Boolean

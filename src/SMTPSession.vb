@@ -83,9 +83,11 @@ Public Class SMTPSession
                         cc += cmd.Substring(i, 1) & " " & Asc(cmd.Substring(i, 1)) & vbCrLf   'mit leerzeichen spttrennen
                     Next
 
-                    If cmd.Length >= 4 Then
+                    ' The terminator may come in a read of its own, so it is looked for at the end of
+                    ' all data received so far.
+                    If inhaltMail.Length >= 4 Then
 
-                        If cmd.Substring(cmd.Length - 4, 1) = vbLf And cmd.Substring(cmd.Length - 3, 1) = "." And cmd.Substring(cmd.Length - 2, 1) = vbCr And cmd.Substring(cmd.Length - 1, 1) = vbLf Then
+                        If inhaltMail.Substring(inhaltMail.Length - 4, 1) = vbLf And inhaltMail.Substring(inhaltMail.Length - 3, 1) = "." And inhaltMail.Substring(inhaltMail.Length - 2, 1) = vbCr And inhaltMail.Substring(inhaltMail.Length - 1, 1) = vbLf Then
 
                             Dim pfad As String = _e.email_pfad & "\"
                             Dim myDirInfo As DirectoryInfo
@@ -142,9 +144,7 @@ Public Class SMTPSession
         End While
 
         Try
-            If tcpC.Connected Then
-                tcpC.Close()
-            End If
+            tcpC.Close()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -254,13 +254,13 @@ Public Class SMTPSession
                     loginHostTo = cmd.Substring(neuStart, cmd.Length - neuStart - neuStopp).Replace(">", "")
                     If mailfrom = Nothing Then
                         showMessage("501 please first 'MAIL FROM:<name@host.de>'.")
-                        showMessage("werte " & mailfrom.ToString & "--" & cmd.ToLower.Trim.IndexOf("rcpt to:").ToString)
+                        RaiseEvent POPS(New args("werte " & mailfrom & "--" & cmd.ToLower.Trim.IndexOf("rcpt to:").ToString))
                         rcptto = Nothing
                     ElseIf cmd.ToLower.Trim.IndexOf("rcpt to:") <> 0 Then
                         showMessage("501 Syntax error in parameters or arguments." & cmd.ToString)
                         rcptto = Nothing
-                    ElseIf arrayEmailGesperrt.Contains(loginName.Trim & "@" & loginHost.Trim) Then
-                        showMessage("251 User not local; will forward to <test@ixriro.de>.")
+                    ElseIf arrayEmailGesperrt.Contains(loginNameTo.Trim & "@" & loginHostTo.Trim) Then
+                        showMessage("550 user " & loginNameTo.Trim & "@" & loginHostTo.Trim & " is locked.")
                         rcptto = Nothing
                     Else
                         rcptto = loginNameTo.Trim & "@" & loginHostTo.Trim
@@ -279,6 +279,8 @@ Public Class SMTPSession
             ElseIf cmd.ToLower.IndexOf("noop") = 0 Then
                 showMessage("250 OK.")
 
+            ElseIf right = "data" And (mailfrom = Nothing Or rcptto = Nothing) Then
+                showMessage("503 please first 'MAIL FROM:<name@host.de>' and 'RCPT TO:<name@host.de>'.")
             Else
                 showMessage(SLCommands(right))
                 RaiseEvent POPS(New args("S:" & SLCommands(right)))

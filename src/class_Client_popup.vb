@@ -62,7 +62,7 @@ Public Class class_Client_popup
     Public Sub showMessage(ByVal Msg As String)
         Dim a As Thread
         a = Thread.CurrentThread
-        Dim b As Byte() = Encoding.Default.GetBytes(Msg & vbCrLf & ".")
+        Dim b As Byte() = Encoding.Default.GetBytes(Msg & vbCrLf)
         clientSocket.Send(b, 0, b.Length, SocketFlags.None)
     End Sub
     Private Sub anzeigeASC2(ByVal anzeige)
@@ -104,6 +104,10 @@ Public Class class_Client_popup
 
             Try
                 count = clientSocket.Receive(buffer, SocketFlags.None)
+                If count = 0 Then
+                    command = "quit"
+                    Continue While
+                End If
                 command = Encoding.ASCII.GetString(buffer, 0, count)
                 ftpCommand(command)
 
@@ -167,8 +171,9 @@ Public Class class_Client_popup
         If cmd = Nothing Then
             cmd = ""
         End If
-        MsgBox("cmd " + cmd)
-        Dim commands As String() = cmd.ToLower.Trim.Split(" ")
+        RaiseEvent anzFolge(New class_MeineArgs_base_popup("cmd " + cmd))
+        Try
+        Dim commands As String() = cmd.Trim.Split(" ")
         command = commands(0).ToLower.Trim
         RaiseEvent anzFolge(New class_MeineArgs_base_popup("C: " + cmd))
         If command = "quit" Then
@@ -223,7 +228,8 @@ Public Class class_Client_popup
             Dim pfadPASS, str As String
             pfadPASS = pfadMail & "\" & loginName & "\password.txt"
             Using sr As New class_save_read
-                If Not sr.checkPerPASS(pfadPASS, commands(1)) Then
+                ' The password is the rest of the line, as typed.
+                If Not sr.checkPerPASS(pfadPASS, cmd.Trim.Substring(5)) Then
                     showMessage("-Err no password ok.")
                     Exit Sub
                 End If
@@ -244,7 +250,7 @@ Public Class class_Client_popup
 
         ElseIf command = "capa" Then
             Dim str As String
-            str = "+OK" & vbCrLf & "USER"
+            str = "+OK" & vbCrLf & "USER" & vbCrLf & "."
 
             showMessage(str)
             RaiseEvent anzFolge(New class_MeineArgs_base_popup("S:" + str))
@@ -261,7 +267,7 @@ Public Class class_Client_popup
             RaiseEvent anzFolge(New class_MeineArgs_base_popup("S:" + str))
         ElseIf command = "auth" Then
 
-            showMessage("+OK" & vbCrLf & "USER")
+            showMessage("+OK" & vbCrLf & "USER" & vbCrLf & ".")
 
         ElseIf command = "help" Then
 
@@ -277,7 +283,7 @@ Public Class class_Client_popup
                     anzahlM += arrayL.Item(a_key).b
                     mailL += a_key & " " & arrayL.Item(a_key).b & " byte " & vbCrLf
                 Next
-                str = "+OK " & arrayL.Count & " messages (" & anzahlM.ToString & " byte)" & vbCrLf & mailL
+                str = "+OK " & arrayL.Count & " messages (" & anzahlM.ToString & " byte)" & vbCrLf & mailL & "."
                 showMessage(str)
                 RaiseEvent anzFolge(New class_MeineArgs_base_popup("S:" + str))
             End If
@@ -288,10 +294,10 @@ Public Class class_Client_popup
                 Dim str As String
                 Dim mailL As String = ""
                 For Each a_key As Integer In arrayL.Keys
-                    mailL += a_key & " " & arrayL.Item(a_key).FullName & vbCrLf
+                    mailL += a_key & " " & arrayL.Item(a_key).name & vbCrLf
 
                 Next
-                str = "+OK" & vbCrLf & mailL
+                str = "+OK" & vbCrLf & mailL & "."
                 showMessage(str)
                 RaiseEvent anzFolge(New class_MeineArgs_base_popup("S:" + str))
             End If
@@ -329,16 +335,15 @@ Public Class class_Client_popup
             End If
 
         ElseIf commands.Length > 1 And arrayL.Count = 0 Then
-            showMessage("quit")
+            showMessage("-Err no such message.")
         ElseIf command = "dele" Then
 
             If commands.Length > 1 Then
 
 
-                MsgBox(arrayL.Item(CInt(commands(1))).fullName)
+                RaiseEvent anzFolge(New class_MeineArgs_base_popup(arrayL.Item(CInt(commands(1))).fullName))
                 Dim mailPfad As String = arrayL.Item(CInt(commands(1))).fullName
 
-                showMessage("+OK message " & commands(1) & " deleted")
                 Dim deleteInfo As New FileInfo(mailPfad)
                 deleteInfo.Delete()
                 ' ordner angezeigt löschen
@@ -347,10 +352,17 @@ Public Class class_Client_popup
                 If deleteInfo.Exists Then
                     deleteInfo.Delete()
                 End If
+                arrayL.Remove(CInt(commands(1)))
+                showMessage("+OK message " & commands(1) & " deleted")
             End If
         Else
-            showMessage("+OK no command")
+            showMessage("-Err no command")
         End If
+        Catch ex As Exception
+            ' A bad argument or a missing file gets an error reply; the session goes on.
+            showMessage("-Err " & ex.Message)
+            RaiseEvent anzFolge(New class_MeineArgs_base_popup("Fehler " & ex.Message))
+        End Try
 
     End Sub
     Private Function istPostfachName(ByVal name As String) As Boolean

@@ -143,7 +143,7 @@ Public Class class_adressbuch
 
             For ind = 0 To emailControll.DGV.RowCount - 1
                 For ind_col = 1 To emailControll.DGV.ColumnCount - 3
-                    save = save & emailControll.DGV(ind_col, ind).Value & ";;"
+                    save = save & class_save_read.maskiereTrenner(emailControll.DGV(ind_col, ind).Value) & ";;"
                 Next
                 ' informationen welche email gesperrt ist und welche nicht
                 If emailControll.arrayEmailGesperrt.Contains(emailControll.DGV(5, ind).Value) = True Then
@@ -180,6 +180,11 @@ Public Class class_adressbuch
 
                 loadarray(ind) = loadarray(ind).Replace(";;", "|")
                 loadrowarray = loadarray(ind).Split("|")
+                ' A short line is filled up with empty fields, so it stops no later line.
+                If loadrowarray.Length < 7 Then loadrowarray = (loadarray(ind) & New String("|"c, 7 - loadrowarray.Length)).Split("|")
+                For ind_feld = 0 To loadrowarray.Length - 1
+                    loadrowarray(ind_feld) = class_save_read.demaskiereTrenner(loadrowarray(ind_feld))
+                Next
 
                 ' die nummer einsetzen
                 emailControll.DGV(0, ind).Value = (ind + 1).ToString
@@ -199,7 +204,8 @@ Public Class class_adressbuch
                 If loadrowarray(6) = "x" Then
                     emailControll.arrayEmailGesperrt.Add(loadrowarray(4), ind)
 
-                Else
+                ElseIf emailControll.arrayEmail.Contains(loadrowarray(4)) = False Then
+                    ' Rows without an email all have "", which is a key once only.
                     emailControll.arrayEmail.Add(loadrowarray(4), ind)
                 End If
                 emailControll.arrayRowsToEmail.Add(ind, loadrowarray(4))
@@ -285,7 +291,7 @@ Public Class class_adressbuch
                         ' der Ordner im dienst muss gelöscht werden, vorher muss der name des Verzeichnisses aber
                         ' vorher soll der zugriff frei gegeben werden. das kennwort wird rausgenommen damit 
                         ' es im combo und im DGV schon entfernt wird, und die richtige funktion aufgerusen wird 
-                        Dim olddirectory As New IO.DirectoryInfo(emailControll.TextBox2.Text & "\" & emailControll.arrayRowsToEmail(rows).ToString.Substring(0, emailControll.arrayRowsToEmail(rows).ToString.IndexOf("@")))
+                        Dim olddirectory As New IO.DirectoryInfo(emailControll.TextBox2.Text & "\" & emailAusDGV.Substring(0, emailAusDGV.IndexOf("@")))
 
                         If olddirectory.Exists = True AndAlso liegtImOrdner(emailControll.TextBox2.Text, olddirectory.FullName) Then
                             olddirectory.Delete(True)
@@ -325,7 +331,9 @@ Public Class class_adressbuch
             End Using
             Return True
         Catch ex As Exception
-
+            Using achf As New class_message_dialog
+                achf.achtung("Der Eintrag wurde nicht gespeichert: " & ex.Message)
+            End Using
         End Try
 
     End Function

@@ -16,12 +16,14 @@ Public Class class_emailinhalt3
             Dim eM As New SortedList
             Dim lineArray() As String = emailInhalt.Split(vbCr)
 
-            email_von = emailInhalt.Substring(vbCr & emailInhalt.ToLower.IndexOf("from:") + 6)
+            ' A header is found at a line start only, so "Reply-To:" or "Delivered-To:" before it do
+            ' not count; the LF put in front lets the first line match as well.
+            email_von = emailInhalt.Substring((vbLf & emailInhalt).ToLower.IndexOf(vbLf & "from:") + 6)
             ' The sender is cut at the next carriage return and reduced to the address inside
             ' angle brackets.
             email_von = nurEmail(email_von.Substring(0, email_von.IndexOf(vbCr)).Trim())
 
-            email_an = emailInhalt.Substring(vbCr & emailInhalt.ToLower.IndexOf("to:") + 3)
+            email_an = emailInhalt.Substring((vbLf & emailInhalt).ToLower.IndexOf(vbLf & "to:") + 3)
             ' Unlike the sender, the recipient keeps any display name and angle brackets.
             email_an = email_an.Substring(0, email_an.IndexOf(vbCr)).Trim()
 

@@ -44,6 +44,8 @@ Public Class class_loadFile_asyncron
 
             End If
         Catch ex As Exception
+        Finally
+            Fs.Close()
         End Try
 
     End Sub
@@ -55,6 +57,7 @@ Public Class class_loadFile_asyncron
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                If Not Fs Is Nothing Then Fs.Close()
             End If
         End If
         Me.disposedValue = True

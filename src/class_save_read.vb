@@ -70,6 +70,18 @@ Public Class class_save_read
         Return hash = digest
     End Function
 
+    ''' <summary>
+    ''' A value in a settings file whose fields are split on "|" or ";;": "%", "|" and ";" are
+    ''' written as "%25", "%7C" and "%3B", so no value shifts the fields after it.
+    ''' </summary>
+    Public Shared Function maskiereTrenner(ByVal wert) As String
+        Return (wert & "").Replace("%", "%25").Replace("|", "%7C").Replace(";", "%3B")
+    End Function
+
+    Public Shared Function demaskiereTrenner(ByVal wert) As String
+        Return (wert & "").Replace("%3B", ";").Replace("%7C", "|").Replace("%25", "%")
+    End Function
+
 #Region "IDisposable Support"
     Private disposedValue As Boolean = False        ' So ermitteln Sie überflüssige Aufrufe
 

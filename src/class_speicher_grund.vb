@@ -5,17 +5,17 @@ Public Class class_speicher_grund : Implements IDisposable
 
     ''' <summary>
     ''' Writes thirteen fields separated by "|" in a fixed order. loadGrundeinstellung reads them
-    ''' back by position, so both lists must change together. A "|" typed into a text box shifts
-    ''' every later field on reload.
+    ''' back by position, so both lists must change together. A "|" typed into a text box is
+    ''' masked, so it shifts no field.
     ''' </summary>
     Public Sub saveGrundeinstellung()
         Dim temp As String = ""
-        temp = temp & emailControll.TextBox1.Text & "|"
-        temp = temp & emailControll.TextBox2.Text & "|"
-        temp = temp & emailControll.TextBox3.Text & "|"
-        temp = temp & emailControll.TextBox5.Text & "|"
-        temp = temp & emailControll.TextBox7.Text & "|"
-        temp = temp & emailControll.TextBox8.Text & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox1.Text) & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox2.Text) & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox3.Text) & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox5.Text) & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox7.Text) & "|"
+        temp = temp & class_save_read.maskiereTrenner(emailControll.TextBox8.Text) & "|"
         ' Booleans are saved as "True" or "False", which the loader converts back implicitly.
         temp = temp & emailControll.email_crypt_ja.Checked.ToString & "|"
         temp = temp & emailControll.email_crypt_nein.Checked.ToString & "|"
@@ -51,12 +51,12 @@ Public Class class_speicher_grund : Implements IDisposable
             End If
             ' With between two and eleven fields an index fails part way through. The Catch
             ' swallows the error, and the fields already assigned stay set.
-            emailControll.TextBox1.Text = temp(0)
-            emailControll.TextBox2.Text = temp(1)
-            emailControll.TextBox3.Text = temp(2)
-            emailControll.TextBox5.Text = temp(3)
-            emailControll.TextBox7.Text = temp(4)
-            emailControll.TextBox8.Text = temp(5)
+            emailControll.TextBox1.Text = class_save_read.demaskiereTrenner(temp(0))
+            emailControll.TextBox2.Text = class_save_read.demaskiereTrenner(temp(1))
+            emailControll.TextBox3.Text = class_save_read.demaskiereTrenner(temp(2))
+            emailControll.TextBox5.Text = class_save_read.demaskiereTrenner(temp(3))
+            emailControll.TextBox7.Text = class_save_read.demaskiereTrenner(temp(4))
+            emailControll.TextBox8.Text = class_save_read.demaskiereTrenner(temp(5))
             emailControll.email_crypt_ja.Checked = temp(6)
             emailControll.email_crypt_nein.Checked = temp(7)
             emailControll.RadioButton1.Checked = temp(8)

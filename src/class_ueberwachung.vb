@@ -36,9 +36,9 @@ Partial Public Class class_ueberwachung
             colNach.DataPropertyName = "nach"
             colNach.ReadOnly = True
             colNach.Resizable = DataGridViewTriState.False
-            ' The "nach" column fills what DGV_pop has left after the fixed columns, e.g. 400 - 80
+            ' The "nach" column fills what DGV_smtp has left after the fixed columns, e.g. 400 - 80
             ' - 40 - 3 = 277.
-            colNach.Width = emailControll.DGV_pop.Width - breite - 3
+            colNach.Width = emailControll.DGV_smtp.Width - breite - 3
 
             ' Added in the order von, nach, anzahl, so anzahl is the last column even though it is
             ' built second.

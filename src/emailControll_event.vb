@@ -422,10 +422,13 @@ Partial Public Class emailControll
         If emailsyncsmtp_interval.Text.Trim = "" Then
             Exit Sub
         End If
-        ' Input must be a whole positive number of seconds. Text that is not numeric makes CInt
-        ' throw, and 0 is rejected by Timer.Interval. More than 2147483 seconds overflows the
-        ' Integer multiplication.
-        Me.timer_sende_www.Interval = CInt(emailsyncsmtp_interval.Text.Trim) * 1000
+        ' Input must be a whole positive number of seconds. Text that is not numeric, 0 or more
+        ' than 2147483 seconds leave the timer unchanged.
+        Try
+            Me.timer_sende_www.Interval = CInt(emailsyncsmtp_interval.Text.Trim) * 1000
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         If Me.timer_sende_www.Enabled = False Then
             Me.timer_sende_www.Enabled = True
@@ -438,7 +441,11 @@ Partial Public Class emailControll
         If emailsyncpop_inteval.Text.Trim = "" Then
             Exit Sub
         End If
-        Me.timer_hole_www.Interval = CInt(emailsyncpop_inteval.Text.Trim) * 1000
+        Try
+            Me.timer_hole_www.Interval = CInt(emailsyncpop_inteval.Text.Trim) * 1000
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         If Me.timer_hole_www.Enabled = False Then
             Me.timer_hole_www.Enabled = True

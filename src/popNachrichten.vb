@@ -6,6 +6,7 @@ Public Class popNachrichten
     Event POPS(ByVal e As args)
     Private Client As New TcpClient
     Private POP3Stream As NetworkStream
+    Private POP3Reader As IO.StreamReader
     Private Connected As Boolean = False
     Private emailServer As String = ""
     Private emailPort As Integer = 110
@@ -81,6 +82,12 @@ Public Class popNachrichten
 
                 System.Threading.Thread.Sleep(1000)
 
+                ' An error answer, such as a refused password, ends the session.
+                If response.IndexOf("+OK") = -1 Then
+                    Send("QUIT")
+                    com = "quit"
+                End If
+
                 If response.IndexOf("+OK") > -1 And lastKommand.IndexOf("PASS") > -1 Then
                     Send("LIST")
                     System.Threading.Thread.Sleep(1000)
@@ -142,6 +149,7 @@ Public Class popNachrichten
 
             RaiseEvent POPS(New args("C:+OK Close"))
         Catch ex As Exception
+            Disconnect()
         End Try
 
     End Sub
@@ -172,13 +180,14 @@ Public Class popNachrichten
         Try
             Client.Connect(emailServer, emailPort)
             POP3Stream = Client.GetStream
+            POP3Reader = New IO.StreamReader(POP3Stream)
             CheckResponse(GetResponse())
             Send("USER " + emailUser)
             CheckResponse(GetResponse())
             Send("PASS " + emailKennwort)
             Connected = True
         Catch ex As Exception
-            Disconnect()
+            Client.Close()
             Return False
         End Try
         Return True
@@ -212,13 +221,20 @@ Public Class popNachrichten
 
     Function GetResponse() As String
 
-        Dim reader As New IO.StreamReader(POP3Stream)
+        ' One reader for the whole session keeps what it has read ahead.
+        Dim reader As IO.StreamReader = POP3Reader
         Dim response As New StringBuilder
 
         Try
-            Do While reader.Peek() > -1
+            ' One line, and for LIST and RETR every line up to the closing ".", however many reads
+            ' the answer takes.
+            Dim zeile As String = reader.ReadLine()
+            Dim mehrzeilig As Boolean = zeile IsNot Nothing AndAlso zeile.StartsWith("+OK") AndAlso (lastKommand.StartsWith("LIST") Or lastKommand.StartsWith("RETR"))
+            response.Append(zeile + vbCrLf)
+            Do While mehrzeilig AndAlso zeile IsNot Nothing AndAlso zeile <> "."
 
-                response.Append(reader.ReadLine() + vbCrLf)
+                zeile = reader.ReadLine()
+                response.Append(zeile + vbCrLf)
             Loop
             If response.ToString.IndexOf(CChar(vbCr)) > -1 Then
                 RaiseEvent POPS(New args("S:" + response.ToString.Substring(0, response.ToString.IndexOf(CChar(vbCr)))))

@@ -43,7 +43,7 @@ Public Class pop_load_www
             th.Start()
 
         Catch ex As Exception
-
+            MsgBox("start pop_load_www " + ex.Message)
         End Try
     End Sub
     Sub AddCounter(ByVal e As class_statistikPOP3)
@@ -161,7 +161,7 @@ Public Class pop_load_www
             th.Start()
 
         Catch ex As Exception
-
+            MsgBox("start pop_load_www " + ex.Message)
         End Try
 
     End Sub

@@ -12,14 +12,14 @@ Public Class zusatzPOP
 
         If ersetzten <> "" Then
 
-            ' Fields are split on "|", so a value containing "|" shifts every later index.
+            ' Fields are split on "|"; saveFormular masks a "|" inside a value.
             Dim ini_werte() As String = ersetzten.Split("|"c)
-            emailControll.emailserverpop.Text = ini_werte(0)
-            emailControll.emailportpop.Text = ini_werte(1)
-            emailControll.emailanmeldenamepop.Text = ini_werte(2)
-            emailControll.emailkennwortpop.Text = ini_werte(3)
-            emailControll.emailemailpop.Text = ini_werte(4)
-            emailControll.emailsyncpop_inteval.Text = ini_werte(5)
+            emailControll.emailserverpop.Text = class_save_read.demaskiereTrenner(ini_werte(0))
+            emailControll.emailportpop.Text = class_save_read.demaskiereTrenner(ini_werte(1))
+            emailControll.emailanmeldenamepop.Text = class_save_read.demaskiereTrenner(ini_werte(2))
+            emailControll.emailkennwortpop.Text = class_save_read.demaskiereTrenner(ini_werte(3))
+            emailControll.emailemailpop.Text = class_save_read.demaskiereTrenner(ini_werte(4))
+            emailControll.emailsyncpop_inteval.Text = class_save_read.demaskiereTrenner(ini_werte(5))
 
             ' CBool parses the "True"/"False" text that Boolean.ToString writes in saveFormular.
             emailControll.emailsyncpop_on.Checked = CBool(ini_werte(6))
@@ -57,12 +57,12 @@ Public Class zusatzPOP
 
         ' Field order must match the indexes in loadFormular: 0-6 settings, 7-10 schedule, 11 last
         ' sync.
-        Dim zusam As String = emailControll.emailserverpop.Text.Trim & "|" & _
-        emailControll.emailportpop.Text.Trim & "|" & _
-        emailControll.emailanmeldenamepop.Text.Trim & "|" & _
-        emailControll.emailkennwortpop.Text.Trim & "|" & _
-        emailControll.emailemailpop.Text.Trim & "|" & _
-        emailControll.emailsyncpop_inteval.Text.Trim & "|" & _
+        Dim zusam As String = class_save_read.maskiereTrenner(emailControll.emailserverpop.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailportpop.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailanmeldenamepop.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailkennwortpop.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailemailpop.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailsyncpop_inteval.Text.Trim) & "|" & _
         emailControll.emailsyncpop_on.Checked.ToString & "|" & _
         emailControll.emailsyncpop_wtvon.Text & "|" & _
         emailControll.emailsyncpop_zeitvon.Text & "|" & _

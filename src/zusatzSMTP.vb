@@ -15,12 +15,12 @@ Public Class zusatzSMTP
 
         If ersetzten <> "" Then
             Dim ini_werte() As String = ersetzten.Split("|"c)
-            emailControll.emailserversmtp.Text = ini_werte(0)
-            emailControll.emailportsmtp.Text = ini_werte(1)
-            emailControll.emailanmeldenamesmtp.Text = ini_werte(2)
-            emailControll.emailkennwortsmtp.Text = ini_werte(3)
-            emailControll.emailemailsmtp.Text = ini_werte(4)
-            emailControll.emailsyncsmtp_interval.Text = ini_werte(5)
+            emailControll.emailserversmtp.Text = class_save_read.demaskiereTrenner(ini_werte(0))
+            emailControll.emailportsmtp.Text = class_save_read.demaskiereTrenner(ini_werte(1))
+            emailControll.emailanmeldenamesmtp.Text = class_save_read.demaskiereTrenner(ini_werte(2))
+            emailControll.emailkennwortsmtp.Text = class_save_read.demaskiereTrenner(ini_werte(3))
+            emailControll.emailemailsmtp.Text = class_save_read.demaskiereTrenner(ini_werte(4))
+            emailControll.emailsyncsmtp_interval.Text = class_save_read.demaskiereTrenner(ini_werte(5))
             emailControll.emailsyncsmtp_on.Checked = CBool(ini_werte(6))
             If emailControll.emailsyncsmtp_on.Checked = True Then
                 emailControll.GroupBox14.Enabled = False
@@ -36,12 +36,12 @@ Public Class zusatzSMTP
 
         ' Field order must match the indexes in loadFormular: 0-6 settings, 7-10 schedule, 11 last
         ' sync.
-        Dim zusam As String = emailControll.emailserversmtp.Text.Trim & "|" & _
-        emailControll.emailportsmtp.Text.Trim & "|" & _
-        emailControll.emailanmeldenamesmtp.Text.Trim & "|" & _
-        emailControll.emailkennwortsmtp.Text.Trim & "|" & _
-        emailControll.emailemailsmtp.Text.Trim & "|" & _
-        emailControll.emailsyncsmtp_interval.Text.Trim & "|" & _
+        Dim zusam As String = class_save_read.maskiereTrenner(emailControll.emailserversmtp.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailportsmtp.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailanmeldenamesmtp.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailkennwortsmtp.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailemailsmtp.Text.Trim) & "|" & _
+        class_save_read.maskiereTrenner(emailControll.emailsyncsmtp_interval.Text.Trim) & "|" & _
         emailControll.emailsyncsmtp_on.Checked.ToString & "|" & _
         emailControll.emailsyncsmtp_wtvon.Text & "|" & _
         emailControll.emailsyncsmtp_zeitvon.Text & "|" & _

@@ -20,6 +20,8 @@
         Using lesen As New class_save_read
             Assert.AreEqual("geheim", lesen.leseIniK_Crypt(passwortDatei))
         End Using
+        ' A separator inside a value moves no field.
+        tippe(6, 1, "geh|eim;;")
         starteNeu()
         Assert.AreEqual(2, fenster.DGV.RowCount)
         Assert.AreEqual("bob@" & domain(), fenster.DGV(5, 1).Value)
@@ -77,6 +79,22 @@
         Assert.IsTrue(Directory.Exists(mailOrdner("robert")))
         Assert.AreEqual("robert@" & domain(), fenster.DGV(5, 1).Value)
         Assert.AreEqual("", fenster.DGV(6, 1).Value)
+        ' An address added since the start is renamed in its own folder.
+        fenster.ts_neu.PerformClick()
+        tippe(4, 2, "carol")
+        tippe(4, 2, "carla")
+        Assert.IsFalse(Directory.Exists(mailOrdner("carol")))
+        Assert.IsTrue(Directory.Exists(mailOrdner("carla")))
+        Assert.AreEqual("carla@" & domain(), fenster.DGV(5, 2).Value)
+    End Sub
+
+    <Test> Public Sub Leere_und_kurze_Zeilen_halten_das_Laden_nicht_auf()
+        grundeinstellung()
+        File.WriteAllText("ixriro_email_adress.ini", "01.01.2026 12.00;;;;;;;;;;;;|01.01.2026 12.00;;;;;;;;;;;;|kaputt|01.01.2026 12.00;;;;;;bob;;bob@x;;;;|")
+        starte()
+        Assert.AreEqual(4, fenster.DGV.RowCount)
+        Assert.AreEqual("bob@x", fenster.DGV(5, 3).Value)
+        Assert.IsTrue(fenster.arrayEmail.Contains("bob@x"))
     End Sub
 
     <Test> Public Sub Alias_darf_nicht_aus_dem_Mailordner_fuehren()
@@ -96,6 +114,23 @@
                 neu.schreibeIniK_Crypt(datei, text)
                 Assert.AreEqual(text, neu.leseIniK_Crypt(datei))
             Next
+        End Using
+        Using des As New class_crypt
+            Assert.AreEqual("geheim", des.crypt_decrypt2("decrypt", des.crypt_decrypt2("crypt", "geheim", False), False))
+            des.crypt_decrypt2("crypt", "kennwort", True)
+            Assert.AreEqual("kennwort", des.crypt_decrypt2("decrypt", "", True))
+        End Using
+    End Sub
+
+    <Test> Public Sub Datei_wird_im_Hintergrund_gelesen_und_freigegeben()
+        Dim datei As String = Path.Combine(ordner, "x.txt")
+        File.WriteAllText(datei, "Hallo")
+        Using laden As New class_loadFile_asyncron
+            laden.start(datei)
+            pumpe(Function() laden.checkFertig, 5)
+            Assert.AreEqual("Hallo", Text.Encoding.ASCII.GetString(laden.LesePuffer, 0, 5))
+        End Using
+        Using alleine As New FileStream(datei, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
         End Using
     End Sub
 

@@ -191,10 +191,14 @@ Public Class Zeilenclient
     End Sub
 
     Public Function sende(ByVal zeile As String) As String
-        Dim daten As Byte() = Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(zeile & vbCrLf)
-        client.GetStream().Write(daten, 0, daten.Length)
+        schreibe(zeile & vbCrLf)
         Return leser.ReadLine()
     End Function
+
+    Public Sub schreibe(ByVal inhalt As String)
+        Dim daten As Byte() = Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(inhalt)
+        client.GetStream().Write(daten, 0, daten.Length)
+    End Sub
 
     ''' <summary>
     ''' The lines of a multi-line answer up to the closing ".".

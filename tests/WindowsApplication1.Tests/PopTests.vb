@@ -36,6 +36,7 @@ Imports System.Text
                                                                 a.Add(c.sende("RETR 2"))
                                                                 a.AddRange(c.bisPunkt())
                                                                 a.Add(c.sende("DELE 1"))
+                                                                a.Add(c.sende("RETR x"))
                                                                 a.Add(c.sende("QUIT"))
                                                             End Using
                                                             Return a
@@ -48,6 +49,10 @@ Imports System.Text
         Assert.Contains("Erste Mail", ergebnis)
         Assert.Contains("Zweite Mail", ergebnis)
         Assert.Contains("+OK message 1 deleted.", ergebnis)
+        ' A bad message number gets an error, and the session goes on.
+        StringAssert.StartsWith("-Err", ergebnis(ergebnis.Count - 2))
+        Assert.AreEqual("+OK bye", ergebnis.Last)
+        Assert.IsFalse(meldungen.Any(Function(m) m.StartsWith("Fehler")))
         Assert.AreEqual(1, Directory.GetFiles(mailOrdner("bob"), "*.mail").Length)
         pumpe(Function() fenster.DGV_pop.RowCount = 1)
         Assert.AreEqual("127.0.0.1", fenster.DGV_pop(0, 0).Value)
@@ -82,5 +87,53 @@ Imports System.Text
         ' The clients above leave without QUIT; the server ends those sessions quietly.
         pumpe(Function() False, 2)
         Assert.IsFalse(meldungen.Any(Function(m) m.StartsWith("Fehler")))
+    End Sub
+
+    ''' <summary>
+    ''' The second POP3 server: FTPSession accepts the clients, class_Client_popup answers them.
+    ''' </summary>
+    <Test> Public Sub Zweiter_POP3_Server_antwortet_nach_Protokoll()
+        Dim mail As String = Path.Combine(ordner, "mail")
+        Directory.CreateDirectory(Path.Combine(mail, "bob"))
+        Using schreiben As New class_save_read
+            schreiben.schreibeIniK_Crypt(Path.Combine(mail, "bob", "password.txt"), "Geh eim")
+            schreiben.schreibeIniK(Path.Combine(mail, "bob", "20260101120000000_n.mail"), "Subject: eins" & vbCrLf & vbCrLf & "Erste Mail" & vbCrLf & "." & vbCrLf)
+            schreiben.schreibeIniK(Path.Combine(mail, "bob", "20260101120000001_n.mail"), "Subject: zwei" & vbCrLf & vbCrLf & "Zweite Mail" & vbCrLf & "." & vbCrLf)
+        End Using
+        Dim hafen As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        hafen.Start()
+        Dim server As New FTPSession(New class_uebergabeArgs(hafen, "test", New Collections.SortedList, New Collections.SortedList, mail, ordner, "False"))
+        Dim serverThread As New Threading.Thread(AddressOf server.ProcessThread) With {.IsBackground = True}
+        serverThread.Start()
+        Dim port As Integer = CType(hafen.LocalEndpoint, Net.IPEndPoint).Port
+        Dim a As List(Of String) = imHintergrund(Function()
+                                                     Dim z As New List(Of String)
+                                                     Using erster As New Zeilenclient(port), c As New Zeilenclient(port)
+                                                         z.Add(c.Gruss)
+                                                         z.Add(c.sende("USER bob"))
+                                                         z.Add(c.sende("PASS Geh eim"))
+                                                         z.Add(c.sende("LIST"))
+                                                         z.AddRange(c.bisPunkt())
+                                                         z.Add(c.sende("RETR 2"))
+                                                         z.AddRange(c.bisPunkt())
+                                                         z.Add(c.sende("DELE 1"))
+                                                         z.Add(c.sende("STAT"))
+                                                         z.Add(c.sende("QUIT"))
+                                                     End Using
+                                                     Return z
+                                                 End Function)
+        hafen.Stop()
+        StringAssert.StartsWith("+OK <", a(0))
+        Assert.AreEqual("+OK bob is known here.", a(1))
+        StringAssert.StartsWith("+OK Wecome! 2 messages", a(2))
+        StringAssert.StartsWith("+OK 2 messages", a(3))
+        StringAssert.StartsWith("1 ", a(4))
+        StringAssert.StartsWith("2 ", a(5))
+        Assert.IsTrue(a.Any(Function(z) z.EndsWith(" Mail")))
+        Assert.AreEqual("+OK message 1 deleted", a(a.Count - 3))
+        StringAssert.StartsWith("+OK 1 ", a(a.Count - 2))
+        Assert.AreEqual("+OK bye", a(a.Count - 1))
+        Assert.AreEqual(1, Directory.GetFiles(Path.Combine(mail, "bob"), "*.mail").Length)
+        CollectionAssert.IsEmpty(meldungen)
     End Sub
 End Class

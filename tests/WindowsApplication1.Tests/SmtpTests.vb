@@ -78,5 +78,35 @@
         StringAssert.StartsWith("550", sende("mallory@" & domain(), "alice@" & domain())(2))
         StringAssert.StartsWith("550", sende("bob@" & domain(), "alice@" & domain())(2))
         Assert.AreEqual(0, Directory.GetFiles(mailOrdner("alice"), "*.mail").Length)
+        ' A locked recipient is refused as well.
+        Assert.AreEqual("550 user bob@" & domain() & " is locked.", sende("alice@" & domain(), "bob@" & domain())(3))
+        Assert.AreEqual(0, Directory.GetFiles(mailOrdner("bob"), "*.mail").Length)
+    End Sub
+
+    <Test> Public Sub DATA_nur_nach_MAIL_und_RCPT_und_Ende_in_eigenem_Paket()
+        grundeinstellung()
+        starteMitAdressen("alice", "bob")
+        klick(fenster.PictureBox11)
+        Dim antworten As List(Of String) = imHintergrund(Function()
+                                                             Dim a As New List(Of String)
+                                                             Using c As New Zeilenclient(smtpPort)
+                                                                 a.Add(c.sende("DATA"))
+                                                                 a.Add(c.sende("MAIL FROM:<mallory@" & domain() & ">"))
+                                                                 a.Add(c.sende("DATA"))
+                                                                 a.Add(c.sende("MAIL FROM:<alice@" & domain() & ">"))
+                                                                 a.Add(c.sende("RCPT TO:<bob@" & domain() & ">"))
+                                                                 a.Add(c.sende("DATA"))
+                                                                 c.schreibe("Subject: Test" & vbCrLf & vbCrLf & "Hallo Bob" & vbCrLf)
+                                                                 Threading.Thread.Sleep(500)
+                                                                 a.Add(c.sende("."))
+                                                                 a.Add(c.sende("QUIT"))
+                                                             End Using
+                                                             Return a
+                                                         End Function)
+        StringAssert.StartsWith("503", antworten(0))
+        StringAssert.StartsWith("503", antworten(2))
+        StringAssert.StartsWith("354", antworten(5))
+        Assert.AreEqual("250 Mail queued", antworten(6))
+        Assert.AreEqual(1, Directory.GetFiles(mailOrdner("bob"), "*.mail").Length)
     End Sub
 End Class

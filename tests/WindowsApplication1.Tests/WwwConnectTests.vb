@@ -64,7 +64,7 @@ Imports System.Net.Sockets
     Private Sub postAusgang()
         Directory.CreateDirectory(mailOrdner("sendewww"))
         Using schreiben As New class_save_read
-            schreiben.schreibeIniK(Path.Combine(mailOrdner("sendewww"), "20260101120000000_n.mail"), "From: Alice <alice@" & domain() & ">" & vbCrLf & "To: someone@other.example" & vbCrLf & vbCrLf & "Hallo nach aussen" & vbCrLf & "." & vbCrLf)
+            schreiben.schreibeIniK(Path.Combine(mailOrdner("sendewww"), "20260101120000000_n.mail"), "From: Alice <alice@" & domain() & ">" & vbCrLf & "Reply-To: alice@" & domain() & vbCrLf & "To: someone@other.example" & vbCrLf & vbCrLf & "Hallo nach aussen" & vbCrLf & "." & vbCrLf)
         End Using
     End Sub
 
@@ -87,6 +87,7 @@ Imports System.Net.Sockets
         Assert.AreEqual(2, meldungen.Where(Function(m) m = "Bitte füllen Sie alle Felder aus.").Count)
         kontoPOP(110)
         kontoSMTP(25)
+        fenster.emailkennwortpop.Text = "kenn|wort"
         fenster.emailsyncpop_inteval.Text = "60"
         fenster.emailsyncpop_wtvon.SelectedItem = morgen()
         fenster.emailsyncpop_wtbis.SelectedItem = morgen()
@@ -101,6 +102,8 @@ Imports System.Net.Sockets
         Assert.AreEqual("", fenster.emailsyncpop_last.Text)
         starteNeu()
         Assert.AreEqual("carol", fenster.emailanmeldenamepop.Text)
+        Assert.AreEqual("kenn|wort", fenster.emailkennwortpop.Text)
+        Assert.AreEqual("carol@other.example", fenster.emailemailpop.Text)
         Assert.AreEqual("kennwort", fenster.emailkennwortsmtp.Text)
         Assert.AreEqual("25", fenster.emailportsmtp.Text)
         Assert.AreEqual("60", fenster.emailsyncpop_inteval.Text)
@@ -173,6 +176,68 @@ Imports System.Net.Sockets
         Assert.AreNotEqual("", fenster.emailsyncpop_last.Text)
     End Sub
 
+    <Test> Public Sub Sync_mit_falschem_Passwort_endet_die_Sitzung()
+        grundeinstellung()
+        starteMitAdressen("alice")
+        starteAnbieter()
+        kontoPOP(hafenPort(anbieterPop))
+        fenster.emailkennwortpop.Text = "falsch"
+        fenster.emailsyncpop_on.Checked = True
+        klick(fenster.button_sync_pop)
+        pumpe(Function() Not Application.OpenForms.OfType(Of pop_load_www).Any(), 30)
+        Assert.IsFalse(Application.OpenForms.OfType(Of pop_load_www).Any())
+        Assert.AreEqual(1, Directory.GetFiles(Path.Combine(anbieter, "carol"), "*.mail").Length)
+    End Sub
+
+    <Test> Public Sub Sync_ohne_Ablageordner_meldet_den_Fehler()
+        grundeinstellung()
+        starteMitAdressen("alice")
+        kontoPOP(freierPort())
+        File.WriteAllText(Path.Combine(ordner, "datei"), "")
+        fenster.TextBox2.Text = Path.Combine(ordner, "datei")
+        fenster.emailsyncpop_on.Checked = True
+        klick(fenster.button_sync_pop)
+        pumpe(Function() meldungen.Count > 0, 10)
+        Assert.IsTrue(meldungen.Any(Function(m) m.StartsWith("start pop_load_www ")))
+    End Sub
+
+    ''' <summary>
+    ''' A provider whose answer to RETR comes in two parts, a second apart.
+    ''' </summary>
+    <Test> Public Sub Sync_holt_eine_Mail_die_in_Teilen_ankommt()
+        grundeinstellung()
+        starteMitAdressen("alice")
+        Dim server As New TcpListener(IPAddress.Loopback, 0)
+        server.Start()
+        Dim gegenstelle As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+            Sub()
+                Using sitzung As TcpClient = server.AcceptTcpClient()
+                    Dim leser As New StreamReader(sitzung.GetStream())
+                    Dim schreiber As New StreamWriter(sitzung.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    schreiber.WriteLine("+OK anbieter")
+                    Dim zeile As String = leser.ReadLine()
+                    While zeile IsNot Nothing
+                        If zeile.StartsWith("LIST") Then
+                            schreiber.WriteLine("+OK 1 messages" & vbCrLf & "1 30" & vbCrLf & ".")
+                        ElseIf zeile.StartsWith("RETR") Then
+                            schreiber.Write("+OK 30" & vbCrLf & "Subject: Teile" & vbCrLf)
+                            Threading.Thread.Sleep(1500)
+                            schreiber.WriteLine(vbCrLf & "zweiter Teil" & vbCrLf & ".")
+                        Else
+                            schreiber.WriteLine("+OK")
+                        End If
+                        zeile = leser.ReadLine()
+                    End While
+                End Using
+            End Sub)
+        kontoPOP(hafenPort(server))
+        fenster.emailsyncpop_on.Checked = True
+        klick(fenster.button_sync_pop)
+        pumpe(Function() Directory.Exists(mailOrdner("alice")) AndAlso Directory.GetFiles(mailOrdner("alice"), "*.mail").Length > 0 AndAlso Not Application.OpenForms.OfType(Of pop_load_www).Any(), 30)
+        server.Stop()
+        Assert.AreEqual("Subject: Teile" & vbCrLf & vbCrLf & "zweiter Teil" & vbCrLf & "." & vbCrLf, File.ReadAllText(Directory.GetFiles(mailOrdner("alice"), "*.mail")(0)))
+    End Sub
+
     <Test> Public Sub Sync_sendet_sendewww_ueber_den_Anbieter()
         grundeinstellung()
         starteMitAdressen("alice")
@@ -191,6 +256,26 @@ Imports System.Net.Sockets
         StringAssert.Contains("Hallo nach aussen", File.ReadAllText(angekommen(0)))
     End Sub
 
+    ''' <summary>
+    ''' A mail with a text part and two attachments, taken apart by class_emailinhalt2.
+    ''' </summary>
+    <Test> Public Sub Mailinhalt_wird_in_Kopf_Text_und_Anhaenge_zerlegt()
+        Dim teil As String = "--grenze" & vbCrLf & "Content-Type: application/{0}; name=""{1}""" & vbCrLf & "Content-Disposition: attachment; filename=""{1}""" & vbCrLf & vbCrLf & "QUJD" & vbCrLf
+        Dim mail As String = "Delivered-To: postmaster@other.example" & vbCrLf & "From: Dave <dave@other.example>" & vbCrLf & "To: carol@other.example" & vbCrLf & _
+            "Subject: Anhang" & vbCrLf & "Date: Tue, 15 Dec 2026 10:00:00 +0100" & vbCrLf & "Content-Type: multipart/mixed; boundary=""grenze""" & vbCrLf & vbCrLf & _
+            "--grenze" & vbCrLf & "Content-Type: text/plain; charset=utf-8" & vbCrLf & "Content-Transfer-Encoding: 7bit" & vbCrLf & vbCrLf & "Hallo Carol" & vbCrLf & _
+            String.Format(teil, "pdf", "a.pdf") & String.Format(teil, "zip", "b.zip") & "--grenze--" & vbCrLf
+        File.WriteAllText("20260101120000000_n.mail", mail)
+        Using inhalt As New class_emailinhalt2
+            inhalt.extract(Path.Combine(ordner, "20260101120000000_n.mail"))
+            Assert.AreEqual("carol@other.example", inhalt.email_an)
+            Assert.AreEqual("Dave <dave@other.example>", inhalt.email_von)
+            Assert.AreEqual("Tue, 15 Dec 2026 10:00:00 +0100", inhalt.email_date)
+            Assert.AreEqual("Hallo Carol", inhalt.email_body_text)
+            Assert.AreEqual(2, inhalt.email_anhang_Liste.Count)
+        End Using
+    End Sub
+
     <Test> Public Sub Zeitgeber_holen_und_senden_von_selbst()
         grundeinstellung()
         starteMitAdressen("alice", "bob")
@@ -202,9 +287,16 @@ Imports System.Net.Sockets
         fenster.emailsyncpop_wtbis.SelectedItem = morgen()
         fenster.emailsyncsmtp_wtvon.SelectedItem = morgen()
         fenster.emailsyncsmtp_wtbis.SelectedItem = morgen()
+        Dim verlassen As Reflection.MethodInfo = GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        ' No whole positive number leaves the timers as they were.
+        fenster.emailsyncpop_inteval.Text = "drei"
+        fenster.emailsyncsmtp_interval.Text = "0"
+        verlassen.Invoke(fenster.emailsyncpop_inteval, New Object() {EventArgs.Empty})
+        verlassen.Invoke(fenster.emailsyncsmtp_interval, New Object() {EventArgs.Empty})
+        Assert.IsFalse(fenster.timer_hole_www.Enabled)
+        Assert.IsFalse(fenster.timer_sende_www.Enabled)
         fenster.emailsyncpop_inteval.Text = "3"
         fenster.emailsyncsmtp_interval.Text = "3"
-        Dim verlassen As Reflection.MethodInfo = GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         verlassen.Invoke(fenster.emailsyncpop_inteval, New Object() {EventArgs.Empty})
         verlassen.Invoke(fenster.emailsyncsmtp_interval, New Object() {EventArgs.Empty})
         Assert.IsTrue(fenster.timer_hole_www.Enabled)
