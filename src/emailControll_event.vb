@@ -142,7 +142,7 @@ Partial Public Class emailControll
             Return True
         End If
     End Function
-    Private Sub button_sync_Click(sender As Object, e As EventArgs) Handles button_sync_pop.Click
+    Private Sub button_sync_pop_Click(sender As Object, e As EventArgs) Handles button_sync_pop.Click
         Using online As New class_zeitplaner
             online.checkOnlinePOP()
         End Using
@@ -227,7 +227,7 @@ Partial Public Class emailControll
 
     End Sub
 
-    Private Sub CheckBox1_Click(sender As Object, e As EventArgs) Handles emailsyncsmtp_on.Click
+    Private Sub emailsyncsmtp_on_Click(sender As Object, e As EventArgs) Handles emailsyncsmtp_on.Click
 
         ' A checked "on" box disables the schedule group, and an unchecked one enables it. The
         ' scheduler check then runs with the new state.
@@ -241,7 +241,7 @@ Partial Public Class emailControll
         End Using
 
     End Sub
-    Private Sub CheckBox2_Click(sender As Object, e As EventArgs) Handles emailsyncpop_on.Click
+    Private Sub emailsyncpop_on_Click(sender As Object, e As EventArgs) Handles emailsyncpop_on.Click
 
         If emailsyncpop_on.Checked = True Then
             GroupBox17.Enabled = False

@@ -25,12 +25,12 @@ Public Class pop_server
 
 
     Private Sub pop_server_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' sPop is only assigned in Form1_Load, so closing relies on Load having reached that line.
+        ' sPop is only assigned in pop_server_Load, so closing relies on Load having reached that line.
         sPop.closeConn()
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub pop_server_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Label4.Text = emailControll.TextBox5.Text.Trim
             Label6.Text = emailControll.TextBox8.Text.Trim
@@ -101,7 +101,7 @@ Public Class pop_server
     End Sub
 
 #Region ": Custom form methods"
-    Private Sub ListBox1_Format(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ListControlConvertEventArgs) Handles ListBox_pop3.Format
+    Private Sub ListBox_pop3_Format(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ListControlConvertEventArgs) Handles ListBox_pop3.Format
 
     End Sub
 #End Region
