@@ -63,7 +63,7 @@ Public Class POPSession
                 End If
                 dataReceived = System.Text.Encoding.ASCII.GetString(BytesRx, 0, Len)
                 RaiseEvent POPS(New args("C:" & dataReceived.ToString))
-                ftpCommand(dataReceived)
+                popCommand(dataReceived)
             Catch ex As Exception
                 dataReceived = "quit"
             End Try
@@ -92,7 +92,7 @@ Public Class POPSession
         End SyncLock
     End Sub
 
-    Private Sub ftpCommand(ByVal cmd As String)
+    Private Sub popCommand(ByVal cmd As String)
         Try
             Dim cmds As String()
 

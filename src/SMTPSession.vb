@@ -136,7 +136,7 @@ Public Class SMTPSession
                     End If
                 Else
                     RaiseEvent POPS(New args("C:" & cmd.ToString))
-                    ftpCommand(cmd)
+                    smtpCommand(cmd)
                 End If
             Catch ex5 As Exception
                 cmd = "quit"
@@ -179,7 +179,7 @@ Public Class SMTPSession
 
     End Sub
 
-    Private Sub ftpCommand(ByVal cmd As String)
+    Private Sub smtpCommand(ByVal cmd As String)
         Try
             Dim right As String = Nothing
             If cmd = Nothing Then cmd = ""

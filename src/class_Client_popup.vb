@@ -109,7 +109,7 @@ Public Class class_Client_popup
                     Continue While
                 End If
                 command = Encoding.ASCII.GetString(buffer, 0, count)
-                ftpCommand(command)
+                popCommand(command)
 
             Catch ex As Exception
 
@@ -165,7 +165,7 @@ Public Class class_Client_popup
         Return integralMessage
     End Function
 
-    Private Sub ftpCommand(ByVal cmd As String)
+    Private Sub popCommand(ByVal cmd As String)
         Dim command As String = Nothing
 
         If cmd = Nothing Then
