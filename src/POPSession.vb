@@ -18,11 +18,11 @@ Public Class POPSession
     Private pfadMail As String = ""
     Public Delegate Sub SetTextCallback_POPS(ByVal [text_base] As String)
 
-    Public Sub New(ByVal arg1, ByVal arg2, ByVal arg3, ByVal arg4)
-        tcpC = arg1
-        cAdress = arg2
-        cPort = arg3
-        pfadMail = arg4
+    Public Sub New(ByVal tcpCI, ByVal cAdressI, ByVal cPortI, ByVal pfadMailI)
+        tcpC = tcpCI
+        cAdress = cAdressI
+        cPort = cPortI
+        pfadMail = pfadMailI
 
         SLCommands.Add("capa", "+OK" & vbCrLf & "USER" & vbCrLf & "." & vbCrLf)
         SLCommands.Add("user", "+OK")

@@ -263,8 +263,8 @@ Public Class class_adressbuch
             If emailAusDGV <> "" Then
                 ' dann soll frage gestartet werden
                 Dim merker As Integer = 0
-                Using badf As New class_message_dialog
-                    merker = badf.frage_ja_nein("Der Eintrag ist bereits mit der Email '" & emailAusDGV & "' registriert." & vbNewLine & "Wollen Sie die bestehende Email durch die neuen Email '" & email & "' ersetzen." & vbNewLine & "Achtung, wollen Sie alle Einträge der Email '" & emailAusDGV & "' löschen?")
+                Using Message_dialog As New class_message_dialog
+                    merker = Message_dialog.frage_ja_nein("Der Eintrag ist bereits mit der Email '" & emailAusDGV & "' registriert." & vbNewLine & "Wollen Sie die bestehende Email durch die neuen Email '" & email & "' ersetzen." & vbNewLine & "Achtung, wollen Sie alle Einträge der Email '" & emailAusDGV & "' löschen?")
                 End Using
 
 
@@ -283,8 +283,8 @@ Public Class class_adressbuch
 
                         If emailControll.arrayEmailGesperrt.Contains(emailAusDGV) = True Then
                             emailControll.arrayEmailGesperrt.Remove(emailAusDGV)
-                            Using cons As New class_ueberwachung
-                                cons.schreibeDGVGesperrt()
+                            Using ueberwachung As New class_ueberwachung
+                                ueberwachung.schreibeDGVGesperrt()
                             End Using
                         End If
 
@@ -322,8 +322,8 @@ Public Class class_adressbuch
 
 
             ' die email-combo neu aufstellen
-            Using fr As New class_ueberwachung
-                fr.erstelleEmailCombo()
+            Using ueberwachung As New class_ueberwachung
+                ueberwachung.erstelleEmailCombo()
             End Using
 
             Using schr As New class_write_protokoll

@@ -9,8 +9,8 @@ Public Class class_aenderungServer
     End Sub
     Public Sub aenderungServer()
         Try
-            Using get_ As New class_getHostName(ip)
-                newName = get_.getHostNameUP
+            Using host As New class_getHostName(ip)
+                newName = host.getHostNameUP
             End Using
             ' das event auslösen wenn geänderte ip erfolgreich war
             RaiseEvent anzPanel1(New class_panel1(newName))

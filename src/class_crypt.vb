@@ -238,12 +238,12 @@ Public Class class_emailinhalt2 : Implements IDisposable
 
     Public email_anhang_Liste As SortedList
 
-    Sub extract(ByVal gi)
+    Sub extract(ByVal pfad)
         Using lesen As New class_save_read
-            If gi.ToString.IndexOf("_n.mail") > -1 Then
-                emailInhalt = lesen.leseIniK(gi)
+            If pfad.ToString.IndexOf("_n.mail") > -1 Then
+                emailInhalt = lesen.leseIniK(pfad)
             Else
-                emailInhalt = lesen.leseIniK_Crypt(gi)
+                emailInhalt = lesen.leseIniK_Crypt(pfad)
             End If
         End Using
         getExtract(emailInhalt)

@@ -7,11 +7,11 @@ Public Class class_emailinhalt3
     ''' Names containing "_n.mail" are read with leseIniK, all others with leseIniK_Crypt. Any
     ''' failure is swallowed and leaves email_von and email_an as they were.
     ''' </summary>
-    Public Sub extract(ByVal gi)
+    Public Sub extract(ByVal pfad)
         Try
 
             Using scr As New class_save_read
-                If gi.ToString().IndexOf("_n.mail") > -1 Then emailInhalt = scr.leseIniK(gi) Else emailInhalt = scr.leseIniK_Crypt(gi)
+                If pfad.ToString().IndexOf("_n.mail") > -1 Then emailInhalt = scr.leseIniK(pfad) Else emailInhalt = scr.leseIniK_Crypt(pfad)
             End Using
             Dim eM As New SortedList
             Dim lineArray() As String = emailInhalt.Split(vbCr)

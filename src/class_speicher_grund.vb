@@ -37,13 +37,13 @@ Public Class class_speicher_grund : Implements IDisposable
         Try
 
 
-            Dim pfad As String = ""
+            Dim inhalt As String = ""
             Dim temp() As String
-            Using schreiben As New class_save_read
-                pfad = CStr(schreiben.leseIniKomplett("ixriro_email_ground.ini"))
+            Using lesen As New class_save_read
+                inhalt = CStr(lesen.leseIniKomplett("ixriro_email_ground.ini"))
             End Using
 
-            temp = pfad.Split("|")
+            temp = inhalt.Split("|")
             ' An empty or Nothing result splits into a single field, so loading stops and the
             ' controls keep their current values.
             If temp.Length < 2 Then

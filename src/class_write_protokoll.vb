@@ -27,8 +27,8 @@ Public Class class_write_protokoll
         Try
             ' A leading "\\" is masked as ".." so splitting on "\" does not break up a UNC prefix.
             ' Only pfad(0) is unmasked again.
-            Dim ddd As String = emailControll.TextBox3.Text.Trim.Replace("\\", "..")
-            Dim pfad() As String = ddd.Split("\")
+            Dim maskiert As String = emailControll.TextBox3.Text.Trim.Replace("\\", "..")
+            Dim pfad() As String = maskiert.Split("\")
             Dim strPfad As Object = pfad(0).Replace("..", "\\")
             Dim counter As Integer = 0
             ' Each level is created in turn, e.g. "\\srv\logs\mail" creates "\\srv", then
@@ -65,12 +65,12 @@ Public Class class_write_protokoll
                 End If
                 Dim fs As New FileStream(nameLogFileToRead, FileMode.Open)
                 Dim sr As New StreamReader(fs)
-                Dim labSttrLog As String = sr.ReadToEnd
+                Dim protokollText As String = sr.ReadToEnd
                 sr.Close()
                 fs.Close()
                 ' Lines end in CR LF; splitting on both and dropping empty pieces gives one piece
                 ' per line, without line breaks.
-                Dim line() As String = labSttrLog.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
+                Dim line() As String = protokollText.Split(New Char() {Chr(13), Chr(10)}, StringSplitOptions.RemoveEmptyEntries)
                 Dim i As Integer = 0
                 For counter = line.Length - 1 To 0 Step -1
                     ' Pieces of length 1 are skipped, but they still count toward the limit.
@@ -95,15 +95,15 @@ Public Class class_write_protokoll
     Public Sub schreibeProtokoll(ByVal inpuText As String)
         If emailControll.TextBox3.Text.Trim = "" Then Exit Sub
 
-        Dim labZugriffXY As String = emailControll.TextBox3.Text.Trim
+        Dim protokollPfad As String = emailControll.TextBox3.Text.Trim
         Try
 
             ' A trailing "\" is added so that di.FullName ends in a separator before the file name
             ' is appended.
-            If labZugriffXY.Substring(labZugriffXY.Length - 1) <> "\" Then
-                labZugriffXY = labZugriffXY & "\"
+            If protokollPfad.Substring(protokollPfad.Length - 1) <> "\" Then
+                protokollPfad = protokollPfad & "\"
             End If
-            Dim di As DirectoryInfo = New DirectoryInfo(labZugriffXY)
+            Dim di As DirectoryInfo = New DirectoryInfo(protokollPfad)
             If di.Exists = False Then
                 di.Create()
             End If

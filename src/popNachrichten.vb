@@ -25,14 +25,14 @@ Public Class popNachrichten
 
     Delegate Sub SetTextCallback_POPS(ByVal [text_base] As String)
 
-    Public Sub New(ByVal arg1 As Object, ByVal arg2 As Object, ByVal arg3 As Object, ByVal arg4 As Object, ByVal arg5 As Object, ByVal arg6 As Object)
+    Public Sub New(ByVal emailServerI As Object, ByVal emailPortI As Object, ByVal emailUserI As Object, ByVal emailKennwortI As Object, ByVal pfadI As Object, ByVal cryptI As Object)
 
-        emailServer = arg1
-        emailPort = arg2
-        emailUser = arg3
-        emailKennwort = arg4
-        pfad = arg5
-        crypt = arg6
+        emailServer = emailServerI
+        emailPort = emailPortI
+        emailUser = emailUserI
+        emailKennwort = emailKennwortI
+        pfad = pfadI
+        crypt = cryptI
     End Sub
     Private Function berechneDiff(ByVal a As Integer, ByVal b As Integer) As Integer
         Dim diff As Integer = 0
@@ -92,8 +92,8 @@ Public Class popNachrichten
                     Send("LIST")
                     System.Threading.Thread.Sleep(1000)
                     response = GetResponse()
-                    Dim ss As String() = response.Split(CChar(Chr(13)))
-                    nachrichten_anzahl = ss.Length - 3
+                    Dim zeilen As String() = response.Split(CChar(Chr(13)))
+                    nachrichten_anzahl = zeilen.Length - 3
                     If nachrichten_anzahl <= 0 Then
 
                         Send("QUIT")

@@ -93,34 +93,34 @@ Public Class pop_load_www
 
             ListBox2.Items.Clear()
             Dim anzahl As Integer = 0
-            For Each srt As String In pfadSL.Keys
-                Dim f As IO.FileInfo = New IO.FileInfo(srt)
+            For Each datei As String In pfadSL.Keys
+                Dim f As IO.FileInfo = New IO.FileInfo(datei)
                 If f.Exists = True Then anzahl += 1
 
                 If pfadSL.Count = anzahl Then alleVorhanden = True
-                ListBox2.Items.Add(srt + " " + allesUebertragen.ToString + " " + alleVorhanden.ToString)
+                ListBox2.Items.Add(datei + " " + allesUebertragen.ToString + " " + alleVorhanden.ToString)
                 ListBox2.Items.Add(pfadSL.Count.ToString + " = " + anzahl.ToString)
 
             Next
             If allesUebertragen = True And alleVorhanden.ToString = True Then
 
                 timer_checkAllFiles.Enabled = False
-                For Each srt As String In pfadSL.Keys
-                    Dim pfadJa_Nein As String = srt.Substring(srt.LastIndexOf("\") + 1)
+                For Each datei As String In pfadSL.Keys
+                    Dim dateiName As String = datei.Substring(datei.LastIndexOf("\") + 1)
                     For Each s As String In user.Keys
                         Dim di As IO.DirectoryInfo
-                        Dim srt1 As String = srt
-                        Dim srt_1 As String = srt.Substring(0, srt.LastIndexOf("\"))
-                        srt_1 = srt_1.Substring(0, srt_1.LastIndexOf("\")) + "\" + s
-                        di = New IO.DirectoryInfo(srt_1)
+                        Dim srt1 As String = datei
+                        Dim ziel As String = datei.Substring(0, datei.LastIndexOf("\"))
+                        ziel = ziel.Substring(0, ziel.LastIndexOf("\")) + "\" + s
+                        di = New IO.DirectoryInfo(ziel)
                         If di.Exists = False Then di.Create()
-                        srt_1 = srt_1 + "\" + pfadJa_Nein
-                        IO.File.Copy(srt1, srt_1)
+                        ziel = ziel + "\" + dateiName
+                        IO.File.Copy(srt1, ziel)
 
                     Next
 
-                    IO.File.Copy(srt, pfadSaveSi + "\" + pfadJa_Nein)
-                    Dim p As IO.FileInfo = New IO.FileInfo(srt)
+                    IO.File.Copy(datei, pfadSaveSi + "\" + dateiName)
+                    Dim p As IO.FileInfo = New IO.FileInfo(datei)
 
                     p.Delete()
 

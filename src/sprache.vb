@@ -2,7 +2,7 @@ Public Class sprache
 
     Private Sub sprache_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If emailControll.sprache = "" Then
-            getGeman()
+            getGerman()
         End If
         emailControll.Visible = True
     End Sub
@@ -19,7 +19,7 @@ Public Class sprache
     End Sub
 
     Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
-        getGeman()
+        getGerman()
         Close()
     End Sub
     Private Sub PictureBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
@@ -27,12 +27,12 @@ Public Class sprache
         Close()
     End Sub
 
-    Sub getGeman()
+    Sub getGerman()
         If emailControll.sprache = "german" Then
         Else
-            Using kk As New class_schrift_sprachen(emailControll)
-                kk.setGerman(0)
-                kk.setSprachIcon("german")
+            Using schriftSprachen As New class_schrift_sprachen(emailControll)
+                schriftSprachen.setGerman(0)
+                schriftSprachen.setSprachIcon("german")
             End Using
             emailControll.sprache = "german"
         End If
@@ -40,9 +40,9 @@ Public Class sprache
     Sub getEnglish()
         If emailControll.sprache = "english" Then
         Else
-            Using kk As New class_schrift_sprachen(emailControll)
-                kk.setUK(0)
-                kk.setSprachIcon("english")
+            Using schriftSprachen As New class_schrift_sprachen(emailControll)
+                schriftSprachen.setUK(0)
+                schriftSprachen.setSprachIcon("english")
             End Using
             emailControll.sprache = "english"
         End If

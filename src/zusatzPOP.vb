@@ -5,15 +5,15 @@ Public Class zusatzPOP
     ''' Fills the POP controls from the saved record; an empty record leaves them unchanged.
     ''' </summary>
     Public Sub loadFormular()
-        Dim ersetzten As String = ""
+        Dim inhalt As String = ""
         Using eb_ini As New class_save_read
-            ersetzten = eb_ini.leseIniKomplett(emailControll.savePfadWWWServerPop)
+            inhalt = eb_ini.leseIniKomplett(emailControll.savePfadWWWServerPop)
         End Using
 
-        If ersetzten <> "" Then
+        If inhalt <> "" Then
 
             ' Fields are split on "|"; saveFormular masks a "|" inside a value.
-            Dim ini_werte() As String = ersetzten.Split("|"c)
+            Dim ini_werte() As String = inhalt.Split("|"c)
             emailControll.emailserverpop.Text = class_save_read.demaskiereTrenner(ini_werte(0))
             emailControll.emailportpop.Text = class_save_read.demaskiereTrenner(ini_werte(1))
             emailControll.emailanmeldenamepop.Text = class_save_read.demaskiereTrenner(ini_werte(2))

@@ -8,13 +8,13 @@ Public Class zusatzSMTP
     ''' Fills the SMTP controls from the saved record; an empty record leaves them unchanged.
     ''' </summary>
     Public Sub loadFormular()
-        Dim ersetzten As String = ""
+        Dim inhalt As String = ""
         Using eb_ini As New class_save_read
-            ersetzten = eb_ini.leseIniKomplett(emailControll.savePfadWWWServerSmtp)
+            inhalt = eb_ini.leseIniKomplett(emailControll.savePfadWWWServerSmtp)
         End Using
 
-        If ersetzten <> "" Then
-            Dim ini_werte() As String = ersetzten.Split("|"c)
+        If inhalt <> "" Then
+            Dim ini_werte() As String = inhalt.Split("|"c)
             emailControll.emailserversmtp.Text = class_save_read.demaskiereTrenner(ini_werte(0))
             emailControll.emailportsmtp.Text = class_save_read.demaskiereTrenner(ini_werte(1))
             emailControll.emailanmeldenamesmtp.Text = class_save_read.demaskiereTrenner(ini_werte(2))
