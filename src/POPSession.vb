@@ -40,14 +40,10 @@ Public Class POPSession
     Public Sub startSession()
         Dim Len As Integer
         Dim BytesRx As Byte() = New [Byte](255) {}
-        Dim zeit As String
         Dim msg As String
-        Dim zustand As String
         Dim dataReceived As String
         msg = Nothing
         dataReceived = Nothing
-        zeit = Now.ToShortDateString & " " & Now.ToLongTimeString
-        zustand = ""
 
         zeitStempel = "<" & Now.TimeOfDay.ToString.Replace(":", "") & "@" & cAdress & ">"
         msg = "+OK " & zeitStempel & ", POP3 server ready."

@@ -56,15 +56,9 @@ Public Class SMTPSession
     Sub startSession()
         Dim anzBytes As Integer
         Dim cmd As String
-        Dim str As String
         Dim byte_array As Byte() = New Byte(255) {}
-        Dim msg As String = Nothing
         cmd = Nothing
-        Dim zeitStempel As String = Date.Now.ToShortDateString & " " & Date.Now.ToLongTimeString
-        str = ""
-        Dim tt As String
-        tt = "220 ixriro.de ESMTP Server ready."
-        showMessage(tt)
+        showMessage("220 ixriro.de ESMTP Server ready.")
         cmd = ""
         While Not cmd.ToLower.StartsWith("quit")
             Try
@@ -116,18 +110,13 @@ Public Class SMTPSession
                                 dateiname += "_n.mail" 'Endung
                             End If
                             RaiseEvent POPS(New args("Host HostTo--:" & loginHost & " " & loginHostTo & " " & loginHost.Trim.Length.ToString & " " & loginHostTo.Trim.Length.ToString))
-                            Dim file As New class_save_read
-                            Try
+                            Using file As New class_save_read
                                 If _e.crypt = True Then
                                     file.schreibeIniK_Crypt(dateiname, inhaltMail)
                                 Else
                                     file.schreibeIniK(dateiname, inhaltMail)
                                 End If
-                            Finally
-                                If Not file Is Nothing Then
-                                    CType(file, IDisposable).Dispose()
-                                End If
-                            End Try
+                            End Using
                             empfangeEmail = False
                             showMessage("250 Mail queued")
                             empfangeMail = False
@@ -296,15 +285,10 @@ Public Class SMTPSession
     End Sub
     Private Function getMessage(ByVal cI As String)
         Dim ccI As String = ""
-        Dim fileGet As New class_save_read
-        Try
+        Using fileGet As New class_save_read
             If cI = "1" Then ccI = fileGet.leseIniK("c:\Users\jdoe\Documents\t1.mail")
             If cI = "2" Then ccI = fileGet.leseIniK("c:\Users\jdoe\Documents\t2.mail")
-        Finally
-            If Not fileGet Is Nothing Then
-                CType(fileGet, IDisposable).Dispose()
-            End If
-        End Try
+        End Using
         Return ccI
     End Function
 

@@ -60,8 +60,6 @@ Public Class class_Client_popup
         clientSocket.Close()
     End Sub
     Public Sub showMessage(ByVal Msg As String)
-        Dim a As Thread
-        a = Thread.CurrentThread
         Dim b As Byte() = Encoding.Default.GetBytes(Msg & vbCrLf)
         clientSocket.Send(b, 0, b.Length, SocketFlags.None)
     End Sub
@@ -90,10 +88,7 @@ Public Class class_Client_popup
     Public Sub ProcessRequest()
         Dim count As Integer
         Dim buffer As Byte() = New Byte(255) {}
-        Dim data As String = Nothing
         Dim command As String = Nothing
-        Dim details As String = DateTime.Now.ToShortDateString() & " " & DateTime.Now.ToLongTimeString
-        Dim protokoll As String = ""
 
         Dim messageA As String
         zeitStempel = "<" & DateAndTime.Now.TimeOfDay.ToString.Replace(":", "") & "@" & serverName & ">"

@@ -131,7 +131,6 @@ Public Class class_crypt
         Dim sCoded As String
         Dim lBuffer As Long
         Dim lCount As Long
-        Dim lCodeLen As Long
         Dim lOrigLen As Long
 
         If sPassword = "" Or sOriginal = "" Then VernamCode = "" : Exit Function
@@ -251,14 +250,6 @@ Public Class class_emailinhalt2 : Implements IDisposable
 
     Sub getExtract(ByVal emailInhalt)
         Try
-            Dim inhaltListe As New SortedList
-            Dim strArray() As String = emailInhalt.Split(vbNewLine)
-            Dim i As Integer = 0
-            Dim ia As Integer = 0
-            Dim maxI As Integer = 0
-            Dim minI As Integer = 0
-            Dim nob As Integer = 0
-
             If emailInhalt.IndexOf("boundary=") > -1 Then
                 email_trenner1 = emailInhalt.Substring(emailInhalt.ToLower.IndexOf("boundary=" & Chr(34)) + 10)
                 email_trenner1 = email_trenner1.Substring(0, email_trenner1.IndexOf(Chr(34)))
@@ -323,8 +314,6 @@ Public Class class_emailinhalt2 : Implements IDisposable
 
 
     Private Sub getInhaltAnhang()
-        Dim sender As String
-
         Try
             email_anhang_Liste = New SortedList
             For i As Integer = 0 To teileArray.Count - 1
@@ -332,9 +321,7 @@ Public Class class_emailinhalt2 : Implements IDisposable
                 If teileArray.Item(i).ToLower.IndexOf("<html>") > -1 Then
                     email_body_html = teileArray.Item(i)
                 ElseIf teileArray.Item(i).IndexOf("Content-Type: text/plain;") > -1 Then
-
-                    sender = teileArray.Item(i)
-                    getBodyText(sender)
+                    getBodyText(teileArray.Item(i))
                 ElseIf teileArray.Item(i).IndexOf("Content-Disposition: attachment;") > -1 Then
                     getExtractAnhang(teileArray.Item(i))
                 End If
@@ -359,7 +346,6 @@ Public Class class_emailinhalt2 : Implements IDisposable
             Dim email_anhang_art As String = ""
             Dim email_anhang_mime As String = ""
             Dim email_body_text As String = ""
-            Dim t As String = ReverseString(textI)
             email_anhang_mime = textI.Substring(textI.IndexOf("Content-Type:") + 13)
             email_anhang_mime = email_anhang_mime.Substring(email_anhang_mime.IndexOf("/"))
             email_anhang_mime = email_anhang_mime.Substring(0, email_anhang_mime.IndexOf(";"))

@@ -13,8 +13,6 @@ Public Class class_emailinhalt3
             Using scr As New class_save_read
                 If pfad.ToString().IndexOf("_n.mail") > -1 Then emailInhalt = scr.leseIniK(pfad) Else emailInhalt = scr.leseIniK_Crypt(pfad)
             End Using
-            Dim eM As New SortedList
-            Dim lineArray() As String = emailInhalt.Split(vbCr)
 
             ' A header is found at a line start only, so "Reply-To:" or "Delivered-To:" before it do
             ' not count; the LF put in front lets the first line match as well.

@@ -27,7 +27,6 @@ Public Class class_getMailInfo
             Dim di As DirectoryInfo = New DirectoryInfo(pfad_user)
             If di.Exists = False Then Return anzMailX
             Dim f As FileInfo
-            Dim i As Integer = 0
             Dim ii As Integer = 1
             For Each f In New DirectoryInfo(pfad_user).GetFiles("*.mail")
                 pop_server.ListBox_pop3.Items.Add(f.FullName)
@@ -51,8 +50,6 @@ Public Class class_getMailInfo
             Dim di As DirectoryInfo = New DirectoryInfo(pfad_user)
             If di.Exists = False Then Return anzMailX
             Dim f As FileInfo
-            Dim i As Integer = 0
-            Dim ii As Integer = 1
             For Each f In New DirectoryInfo(pfad_user).GetFiles("*.mail")
                 anzMailX.Add(f.Name, Now)
             Next
@@ -86,7 +83,6 @@ Public Class class_getMailInfo
             ' A missing user folder gives an empty list, even though the shown folder now exists.
             If di2.Exists = False Then Return anzMailX2
             Dim f2 As FileInfo
-            Dim i2 As Integer = 0
             Dim ii2 As Integer = 1
             For Each f2 In New DirectoryInfo(pfad_user2).GetFiles("*.mail")
                 If anzMailX.Contains(f2.Name) <> True Then

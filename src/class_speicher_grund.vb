@@ -40,7 +40,7 @@ Public Class class_speicher_grund : Implements IDisposable
             Dim inhalt As String = ""
             Dim temp() As String
             Using lesen As New class_save_read
-                inhalt = CStr(lesen.leseIniKomplett("ixriro_email_ground.ini"))
+                inhalt = lesen.leseIniKomplett("ixriro_email_ground.ini")
             End Using
 
             temp = inhalt.Split("|")

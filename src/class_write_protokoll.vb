@@ -29,12 +29,12 @@ Public Class class_write_protokoll
             ' Only pfad(0) is unmasked again.
             Dim maskiert As String = emailControll.TextBox3.Text.Trim.Replace("\\", "..")
             Dim pfad() As String = maskiert.Split("\")
-            Dim strPfad As Object = pfad(0).Replace("..", "\\")
+            Dim strPfad As String = pfad(0).Replace("..", "\\")
             Dim counter As Integer = 0
             ' Each level is created in turn, e.g. "\\srv\logs\mail" creates "\\srv", then
             ' "\\srv\logs", then "\\srv\logs\mail". The first error ends the loop silently.
             For Each s As String In pfad
-                Dim di As DirectoryInfo = New DirectoryInfo(CStr(strPfad))
+                Dim di As DirectoryInfo = New DirectoryInfo(strPfad)
                 If di.Exists = False Then
                     di.Create()
                 End If
@@ -111,7 +111,7 @@ Public Class class_write_protokoll
             zeit = Now
             ' One file per day, named emailserver_protokollYYYY_MM_DD.txt, with month and day
             ' padded to two digits.
-            nameProtokoll = CStr(di.FullName & "emailserver_protokoll" & CStr(zeit.Year) & "_" & fuelleNull2(CStr(zeit.Month)) & "_" & fuelleNull2(CStr(zeit.Day)) & ".txt")
+            nameProtokoll = di.FullName & "emailserver_protokoll" & zeit.Year & "_" & fuelleNull2(zeit.Month) & "_" & fuelleNull2(zeit.Day) & ".txt"
             ' Append creates the file if it is missing and otherwise writes at its end.
             Dim fs As New FileStream(nameProtokoll, FileMode.Append)
 

@@ -92,7 +92,7 @@ Public Class popNachrichten
                     Send("LIST")
                     System.Threading.Thread.Sleep(1000)
                     response = GetResponse()
-                    Dim zeilen As String() = response.Split(CChar(Chr(13)))
+                    Dim zeilen As String() = response.Split(Chr(13))
                     nachrichten_anzahl = zeilen.Length - 3
                     If nachrichten_anzahl <= 0 Then
 
@@ -120,11 +120,11 @@ Public Class popNachrichten
 
                             Dim pfad1 As String = pfad + "\" + createTeilPfad() + "_j.mail"
                             RaiseEvent POPS(New args("p:" + pfad1))
-                            wr.schreibeIniK_Crypt(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 2))
+                            wr.schreibeIniK_Crypt(pfad1, response.Substring(response.IndexOf(Chr(13)) + 2))
                         Else
                             Dim pfad1 As String = pfad + "\" + createTeilPfad() + "_n.mail"
                             RaiseEvent POPS(New args("p:" + pfad1))
-                            wr.schreibeIniK(pfad1, response.Substring(response.IndexOf(CChar(Chr(13))) + 2))
+                            wr.schreibeIniK(pfad1, response.Substring(response.IndexOf(Chr(13)) + 2))
                         End If
                     End Using
                     response = ""

@@ -109,13 +109,12 @@ Public Class pop_load_www
                     Dim dateiName As String = datei.Substring(datei.LastIndexOf("\") + 1)
                     For Each s As String In user.Keys
                         Dim di As IO.DirectoryInfo
-                        Dim srt1 As String = datei
                         Dim ziel As String = datei.Substring(0, datei.LastIndexOf("\"))
                         ziel = ziel.Substring(0, ziel.LastIndexOf("\")) + "\" + s
                         di = New IO.DirectoryInfo(ziel)
                         If di.Exists = False Then di.Create()
                         ziel = ziel + "\" + dateiName
-                        IO.File.Copy(srt1, ziel)
+                        IO.File.Copy(datei, ziel)
 
                     Next
 
