@@ -7,12 +7,12 @@ Public Class class_message_dialog
     Private disposed As Boolean = False
     Private ThisPropertyValue As Integer
     ''' <summary>
-    ''' An empty question shows no box and returns 0, which matches neither DialogResult.Yes nor
-    ''' DialogResult.No.
+    ''' An empty question shows no box and returns DialogResult.None, which matches neither
+    ''' DialogResult.Yes nor DialogResult.No.
     ''' </summary>
     Public Function frage_ja_nein(ByVal anfrage As String) As Int32
 
-        If anfrage = "" Then Return 0
+        If anfrage = "" Then Return DialogResult.None
         Dim d As DialogResult
         d = MessageBox.Show(anfrage, "", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Return d
