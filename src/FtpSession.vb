@@ -7,7 +7,7 @@ Imports System.Threading
 ''' statistics events.
 ''' </summary>
 Public Class FTPSession
-#Region "exchnage counter to FORM1"
+#Region "exchange counter to emailControll"
     Public Event anzCounter(ByVal e As class_statistikPOP3)
 #End Region
 

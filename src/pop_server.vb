@@ -11,7 +11,7 @@ Public Class pop_server
     Delegate Sub SetTextCallback_base2(ByVal [text_base] As String)
 
 
-#Region "exchange counter to FORM1"
+#Region "exchange counter to emailControll"
     Public Event anzCounterForm(ByVal e As class_statistikPOP3)
 #End Region
 
