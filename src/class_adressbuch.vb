@@ -146,7 +146,7 @@ Public Class class_adressbuch
                     save = save & class_save_read.maskiereTrenner(emailControll.DGV(ind_col, ind).Value) & ";;"
                 Next
                 ' informationen welche email gesperrt ist und welche nicht
-                If emailControll.arrayEmailGesperrt.Contains(emailControll.DGV(5, ind).Value) = True Then
+                If emailControll.arrayEmailGesperrt.Contains(emailControll.DGV(5, ind).Value & "") = True Then
                     save = save & "x"
                 Else
                     save = save & ""
@@ -225,7 +225,7 @@ Public Class class_adressbuch
 
             ' durch alias und die email-domäne, wird die zusammensetzung vorgenommen warum alias
             ' eingabe ohne @domäne erfolgt
-            Dim email As String = aliasI.ToString.Trim & "@" & emailControll.TextBox6.Text.Trim
+            Dim email As String = (aliasI & "").Trim & "@" & emailControll.TextBox6.Text.Trim
 
             Dim emailAusDGV As String = emailControll.DGV(5, rows).Value
 

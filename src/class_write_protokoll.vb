@@ -53,9 +53,9 @@ Public Class class_write_protokoll
             If emailControll.TextBox3.Text.Trim = "" Then Exit Sub
             emailControll.ListBox1.Items.Clear()
             Dim nameLogFileToRead As String = ""
-            ' This keeps the last file that GetFiles returns.
+            ' This keeps the file with the last name: the names end in the date, so it is the newest day's.
             For Each s As FileInfo In New DirectoryInfo(emailControll.TextBox3.Text.Trim).GetFiles("*.txt")
-                nameLogFileToRead = s.FullName
+                If String.CompareOrdinal(s.FullName, nameLogFileToRead) > 0 Then nameLogFileToRead = s.FullName
             Next
             If nameLogFileToRead <> "" Then
                 Dim file As FileInfo = New FileInfo(nameLogFileToRead)

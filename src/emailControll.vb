@@ -198,7 +198,7 @@ Partial Public Class emailControll
                     ' Only deletes when the user name is non-empty; with an empty name the path
                     ' would be the mail root itself and Delete(True) would remove every mailbox.
                     If path.Exists = True And CStr(Me.DGV.Item(4, e.RowIndex).Value) <> "" Then path.Delete(True)
-                    Dim eMail As String = Me.DGV.Item(5, e.RowIndex).Value
+                    Dim eMail As String = Me.DGV.Item(5, e.RowIndex).Value & ""
                     ' Both lists are keyed by the address from column 5, so entries are removed
                     ' by that value.
                     If arrayEmailGesperrt.Contains(eMail) Then arrayEmailGesperrt.Remove(eMail)

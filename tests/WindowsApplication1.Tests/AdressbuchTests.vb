@@ -88,6 +88,22 @@
         Assert.AreEqual("carla@" & domain(), fenster.DGV(5, 2).Value)
     End Sub
 
+    <Test> Public Sub Unfertige_neue_Zeile_haelt_Speichern_und_Loeschen_nicht_auf()
+        grundeinstellung()
+        starteMitAdressen("anna", "bert")
+        ' A new row whose Email cell is still empty stops no save and no delete.
+        fenster.ts_neu.PerformClick()
+        tippe(3, 0, "Anna")
+        zelleKlick(fenster.DGV, 8, 1)
+        zelleKlick(fenster.DGV, 7, 1)
+        Assert.Contains("Der Eintrag wurde nicht gespeichert, da er nicht vollständig ist.", meldungen)
+        Dim adressbuch As String = File.ReadAllText("ixriro_email_adress.ini")
+        StringAssert.Contains(";;Anna;;", adressbuch)
+        StringAssert.DoesNotContain("bert", adressbuch)
+        zelleKlick(fenster.DGV, 8, 1)
+        Assert.AreEqual(1, fenster.DGV.RowCount)
+    End Sub
+
     <Test> Public Sub Leere_und_kurze_Zeilen_halten_das_Laden_nicht_auf()
         grundeinstellung()
         File.WriteAllText("ixriro_email_adress.ini", "01.01.2026 12.00;;;;;;;;;;;;|01.01.2026 12.00;;;;;;;;;;;;|kaputt|01.01.2026 12.00;;;;;;bob;;bob@x;;;;|")

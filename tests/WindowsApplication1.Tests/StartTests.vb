@@ -68,11 +68,17 @@ Imports System.Net
     <Test> Public Sub Protokoll_und_Adressbuchpruefung_in_beiden_Sprachen()
         grundeinstellung()
         starte()
+        ' Files of older days, laid out before and after today's, are not shown.
+        Directory.CreateDirectory(fenster.TextBox3.Text)
+        File.WriteAllText(Path.Combine(fenster.TextBox3.Text, Now.AddDays(-1).ToString("'emailserver_protokoll'yyyy_MM_dd'.txt'")), "00:00:00_gestern")
         Using protokoll As New class_write_protokoll
             For i As Integer = 1 To 35
                 protokoll.schreibeProtokoll("Zeile " & i)
             Next
         End Using
+        For tag As Integer = 2 To 20
+            File.WriteAllText(Path.Combine(fenster.TextBox3.Text, Now.AddDays(-tag).ToString("'emailserver_protokoll'yyyy_MM_dd'.txt'")), "00:00:00_vorher")
+        Next
         fenster.TabControl1.SelectedTab = fenster.TabPage6
         Assert.AreEqual(31, fenster.ListBox1.Items.Count)
         Assert.That(fenster.ListBox1.Items(0), Does.Match("^[0-9:]{8}_Zeile 35$"))
